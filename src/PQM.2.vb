@@ -4,6 +4,7 @@ Option Explicit On
 Imports PrinterQueueWatch
 Imports System.Threading
 Imports System.Data.SqlClient
+Imports SortOrder = System.Windows.Forms.SortOrder
 Imports System.Printing
 Imports System.IO
 Imports System.Drawing.Printing

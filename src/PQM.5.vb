@@ -15,21 +15,6 @@ Partial Public Class PQM
 
     'Required by the Windows Form Designer
 
-    'p/invokes to unmanaged native code
-    Private Declare Auto Function GlobalLock Lib "kernel32.dll" (ByVal handle As IntPtr) As IntPtr
-
-    Private Declare Auto Function GlobalUnlock Lib "kernel32.dll" (ByVal handle As IntPtr) As Integer
-
-    Private Declare Auto Function GlobalFree Lib "kernel32.dll" (ByVal handle As IntPtr) As IntPtr
-
-    Private Declare Auto Function DocumentProperties Lib "winspool.drv" (
-         ByVal hWnd As IntPtr,
-         ByVal hPrinter As IntPtr,
-         ByVal pDeviceName As String,
-         ByVal pDevModeOutput As IntPtr,
-         ByVal pDevModeInput As IntPtr,
-         ByVal fMode As Integer) As Integer
-
     Public Function ResumeJob(jobID As String)
         Try
             ' Two Chr(92) characters give the "\\" UNC prefix, so cmbServer.Text should hold a
