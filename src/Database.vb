@@ -329,9 +329,9 @@ Module Database
 
         ' OpenDB is only tried when the last attempt did not succeed.
         If DBActive = False Then OpenDB()
+        If IsNothing(myitem) = True Then Exit Sub       'make sure that there is a listviewitem to process...
         Dim id As String = myitem.Text
         Dim whereclause As String
-        If IsNothing(myitem) = True Then Exit Sub       'make sure that there is a listviewitem to process...
         Dim myds As New DataSet
 
         Try
@@ -361,9 +361,8 @@ Module Database
             'calculate the total pages and paper
             Dim thispagecount As Integer = Convert.ToInt32(myitem.SubItems(6).Text) * Convert.ToInt32(myitem.SubItems(7).Text)
             Dim thispapercount As Integer
-            ' Duplex jobs use half the sheets. Math.Round rounds halves to the even number, so 15
-            ' pages gives 8 sheets but 5 pages gives 2.
-            If Convert.ToBoolean(myitem.SubItems(10).Text) = True Then thispapercount = CType(Math.Round(thispagecount / 2, 0), Integer) Else thispapercount = thispagecount
+            ' Duplex jobs use half the sheets, a half sheet counting whole: 5 pages gives 3 sheets.
+            If Convert.ToBoolean(myitem.SubItems(10).Text) = True Then thispapercount = CType(Math.Round(thispagecount / 2, 0, MidpointRounding.AwayFromZero), Integer) Else thispapercount = thispagecount
 
             Select Case myaction
                 Case "Add"

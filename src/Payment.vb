@@ -119,7 +119,7 @@ Public Class Payment
                         If Convert.ToBoolean(job.SubItems(10).Text) = True Then
                             ' Duplex bills sheets: (pages + 1) / 2 per copy, so 5 pages and 2
                             ' copies gives 3 × 2 = 6.
-                            jobCount = CInt(((Convert.ToUInt16(job.SubItems(6).Text) + 2 - 1) / 2) * Convert.ToUInt16(job.SubItems(7).Text))
+                            jobCount = CInt(((Convert.ToUInt16(job.SubItems(6).Text) + 2 - 1) \ 2) * Convert.ToUInt16(job.SubItems(7).Text))
                         End If
                     Case "Pages Printed"
                         jobCount = Convert.ToUInt16(job.SubItems(6).Text) * Convert.ToUInt16(job.SubItems(7).Text)
