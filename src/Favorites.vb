@@ -65,7 +65,7 @@ Public Class Favorites
 
     End Sub
 
-    Private Sub cmbFavoritesView_TextChanged(sender As Object, e As System.EventArgs) Handles cmbFavoritesView.TextChanged
+    Private Sub cmbFavoritesView_TextChanged(sender As Object, e As System.EventArgs) Handles cmbFavoritesView.TextChanged, cmbFavoritesView.SelectedIndexChanged
 
         Select Case cmbFavoritesView.Text
             Case "Tile"
