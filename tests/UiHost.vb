@@ -89,6 +89,27 @@ Public Module UiHost
         Return folder
     End Function
 
+    ''' <summary>Points the spooler stand-in at a new, empty spool folder (PQM_SPOOL) for this process.</summary>
+    Public Function NewSpool() As String
+        Dim folder = NewFolder()
+        Environment.SetEnvironmentVariable("PQM_SPOOL", folder)
+        Return folder
+    End Function
+
+    ''' <summary>Runs stubs/pqm-spool with these arguments on the current spool and returns what it printed.</summary>
+    Public Function Spool(ByVal ParamArray args As String()) As String
+        Dim root = AppDomain.CurrentDomain.BaseDirectory
+        While Not File.Exists(Path.Combine(root, "stubs", "pqm-spool"))
+            root = Path.GetDirectoryName(root.TrimEnd("/"c))
+        End While
+        Dim start As New ProcessStartInfo(Path.Combine(root, "stubs", "pqm-spool"), String.Join(" ", args.Select(Function(a) "'" & a & "'"))) With {.UseShellExecute = False, .RedirectStandardOutput = True}
+        Using p = Process.Start(start)
+            Dim output = p.StandardOutput.ReadToEnd().Trim()
+            p.WaitForExit()
+            Return output
+        End Using
+    End Function
+
     Public Function NewFolder() As String
         Dim folder = Path.Combine(Path.GetTempPath(), "pqm-test-" & Guid.NewGuid().ToString("N"))
         Directory.CreateDirectory(folder)

@@ -1,0 +1,65 @@
+Imports System.Reflection
+
+''' <summary>J1 start, J8 sort, J20 what closing saves.</summary>
+Public Class StartTests
+
+    Private Shared Sub Raise(ByVal target As Control, ByVal method As String, ByVal args As EventArgs)
+        target.GetType().GetMethod(method, BindingFlags.NonPublic Or BindingFlags.Instance, Nothing, {args.GetType()}, Nothing).Invoke(target, {args})
+    End Sub
+
+    <Fact>
+    Public Sub StartOpensMainWindowUnlicensedWithThisMachinesQueues()
+        UiHost.NewSpool()
+        UiHost.Spool("add-queue", Environment.MachineName, "Laser1", "share=Laser1")
+        UiHost.OnUi(Sub()
+                        My.Settings.Reset()
+                        My.Settings.Licence = ""
+                        Main.Show()
+                        Assert.Equal("Print Queue Manager 6", Main.Text)
+                        Assert.NotNull(Main.Icon)
+                        Assert.Equal(Environment.MachineName, Main.cmbServer.Text)
+                        Assert.Contains("Laser1", Main.cmbQueues.Items.Cast(Of String))
+                        Assert.False(Main.FavoritesToolStripMenuItem.Enabled)
+                        Assert.False(Main.ReportsToolStripMenuItem.Enabled)
+                        Assert.False(Main.DatabaseToolStripMenuItem.Enabled)
+                        Assert.False(Main.QueueTabs.TabPages(3).Enabled)
+                        Assert.False(Main.QueueTabs.TabPages(4).Enabled)
+                    End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub ColumnClickSortsAndSecondClickReverses()
+        UiHost.OnUi(Sub()
+                        Dim grid = Main.grdPrinterQueue
+                        grid.Items.Clear()
+                        For Each name In {"beta", "alpha", "gamma"}
+                            Dim row As New ListViewItem(CStr(grid.Items.Count + 1))
+                            row.SubItems.Add(name)
+                            grid.Items.Add(row)
+                        Next
+                        Raise(grid, "OnColumnClick", New ColumnClickEventArgs(1))
+                        Assert.Equal({"alpha", "beta", "gamma"}, grid.Items.Cast(Of ListViewItem).Select(Function(i) i.SubItems(1).Text))
+                        Raise(grid, "OnColumnClick", New ColumnClickEventArgs(1))
+                        Assert.Equal({"gamma", "beta", "alpha"}, grid.Items.Cast(Of ListViewItem).Select(Function(i) i.SubItems(1).Text))
+                        grid.Items.Clear()
+                    End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub ClosingSavesWhatTheNextStartReads()
+        UiHost.OnUi(Sub()
+                        Main.cmbServer.Text = "SERVER9"
+                        Main.cmbQueues.Text = "Laser9"
+                        Main.cmbCleanup.Text = "Automatic"
+                        Main.txtPaymentsColor.Text = "0.25"
+                        Main.grdPrinterQueue.Columns(1).Width = 123
+                        Raise(Main, "OnFormClosing", New FormClosingEventArgs(CloseReason.UserClosing, False))
+                        My.Settings.Reload()
+                        Assert.Equal("SERVER9", My.Settings.Server)
+                        Assert.Equal("Laser9", My.Settings.Queue)
+                        Assert.Equal("Automatic", My.Settings.Cleanup)
+                        Assert.Equal(0.25D, My.Settings.PaymentsCostColor)
+                        Assert.Equal("123", My.Settings.PrintQueueColumnWidth.Split("|"c)(1))
+                    End Sub)
+    End Sub
+End Class
