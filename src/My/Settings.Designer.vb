@@ -409,6 +409,18 @@ Namespace My
                 Me("PaymentsRoundCash") = value
             End Set
         End Property
+        
+        <Global.System.Configuration.UserScopedSettingAttribute(),  _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("http://www.vendor.example/")>  _
+        Public Property LicenceServer() As String
+            Get
+                Return CType(Me("LicenceServer"),String)
+            End Get
+            Set
+                Me("LicenceServer") = value
+            End Set
+        End Property
     End Class
 End Namespace
 
