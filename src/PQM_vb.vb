@@ -270,7 +270,7 @@ Partial Public Class PQM
                 ' paused and if not, lets pause it.
                 If chkAutoQueue.Checked = True And _
                     myPrintJobInfoCollection.JobStatus <> PrintJobStatus.Paused And _
-                    MyJob.Text <> jobID Then
+                    MyJob.Text <> CStr(myPrintJobInfoCollection.JobIdentifier) Then
                     ' The status test is an exact comparison, so a job that is Paused along with
                     ' another flag counts as not paused and is paused again.
                     myPrintJobInfoCollection.Pause()
@@ -331,7 +331,7 @@ Partial Public Class PQM
                     (myPrintJobInfoCollection.JobStatus <> PrintJobStatus.Paused And
                     myPrintJobInfoCollection.JobStatus <> PrintJobStatus.Printed And
                     myPrintJobInfoCollection.JobStatus <> (PrintJobStatus.Paused Or PrintJobStatus.Printed)) And
-                    MyJob.Text <> jobID Then
+                    MyJob.Text <> CStr(myPrintJobInfoCollection.JobIdentifier) Then
                     myPrintJobInfoCollection.Pause()
                 End If
 
