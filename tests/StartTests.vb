@@ -14,7 +14,8 @@ Public Class StartTests
         UiHost.OnUi(Sub()
                         My.Settings.Reset()
                         My.Settings.Licence = ""
-                        Main.Show()
+                        ' Start-up is the form's Load; a window another test showed already is loaded again.
+                        If Main.Visible Then Raise(Main, "OnLoad", EventArgs.Empty) Else Main.Show()
                         Assert.Equal("Print Queue Manager 6", Main.Text)
                         Assert.NotNull(Main.Icon)
                         Assert.Equal(Environment.MachineName, Main.cmbServer.Text)

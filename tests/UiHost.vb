@@ -19,6 +19,8 @@ Public Module UiHost
     Public Sub OnUi(ByVal action As Action)
         If ui Is Nothing Then
             Dim ready As New ManualResetEvent(False)
+            ' Mono's file dialogs open on the desktop folder and stop with a message where there is none.
+            Directory.CreateDirectory(Environment.GetFolderPath(Environment.SpecialFolder.DesktopDirectory))
             ui = New Thread(Sub()
                                 host = New Control()
                                 host.CreateControl()
@@ -129,11 +131,10 @@ Public Module UiHost
                 Dim box = AllControls(f).FirstOrDefault(Function(c) (TypeOf c Is TextBox AndAlso Not CType(c, TextBox).ReadOnly) OrElse (TypeOf c Is ComboBox AndAlso CType(c, ComboBox).DropDownStyle <> ComboBoxStyle.DropDownList))
                 If box IsNot Nothing Then box.Text = CStr(reply)
                 Dim ok = If(TryCast(f.AcceptButton, Button), AllControls(f).OfType(Of Button).FirstOrDefault(Function(b) b.DialogResult = DialogResult.OK))
-                If ok IsNot Nothing Then f.BeginInvoke(New MethodInvoker(AddressOf ok.PerformClick)) Else f.DialogResult = DialogResult.OK
+                If ok IsNot Nothing Then ok.PerformClick() Else f.DialogResult = DialogResult.OK
             Else
                 Dim button = AllControls(f).OfType(Of Button).FirstOrDefault(Function(b) b.DialogResult = CType(reply, DialogResult))
-                ' The click runs after this tick, so a box that it opens is answered too.
-                If button IsNot Nothing AndAlso text Is Nothing Then f.BeginInvoke(New MethodInvoker(AddressOf button.PerformClick)) Else f.DialogResult = CType(reply, DialogResult)
+                If button IsNot Nothing AndAlso text Is Nothing Then button.PerformClick() Else f.DialogResult = CType(reply, DialogResult)
             End If
             Exit For
         Next
