@@ -464,10 +464,6 @@ Partial Public Class PQM
 
 #Region " Control "
 
-    Private Sub PQM_Disposed(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Disposed
-        End
-    End Sub
-
     Private Sub PQM_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
         Application.Exit()
     End Sub
