@@ -1,5 +1,6 @@
 ''' <summary>
-''' Sorts the job grid by the text of one column, in the order given.
+''' Sorts the job grid by one column, in the order given: as numbers where both texts are numbers,
+''' as dates where both are dates, else as text.
 ''' </summary>
 Public Class ListViewItemComparer
     Implements IComparer
@@ -13,7 +14,16 @@ Public Class ListViewItemComparer
     End Sub
 
     Public Function Compare(ByVal x As Object, ByVal y As Object) As Integer Implements IComparer.Compare
-        Dim returnVal As Integer = String.Compare(CType(x, ListViewItem).SubItems(col).Text, CType(y, ListViewItem).SubItems(col).Text)
+        Dim a As String = CType(x, ListViewItem).SubItems(col).Text
+        Dim b As String = CType(y, ListViewItem).SubItems(col).Text
+        Dim returnVal As Integer
+        If IsNumeric(a) AndAlso IsNumeric(b) Then
+            returnVal = CDbl(a).CompareTo(CDbl(b))
+        ElseIf IsDate(a) AndAlso IsDate(b) Then
+            returnVal = CDate(a).CompareTo(CDate(b))
+        Else
+            returnVal = String.Compare(a, b)
+        End If
         If order = SortOrder.Descending Then returnVal *= -1
         Return returnVal
     End Function

@@ -32,16 +32,19 @@ Public Class StartTests
     Public Sub ColumnClickSortsAndSecondClickReverses()
         UiHost.OnUi(Sub()
                         Dim grid = Main.grdPrinterQueue
+                        If Not Main.Visible Then Main.Show()
+                        Dim pages = Function() grid.Items.Cast(Of ListViewItem).Select(Function(i) i.SubItems(6).Text)
                         grid.Items.Clear()
-                        For Each name In {"beta", "alpha", "gamma"}
-                            Dim row As New ListViewItem(CStr(grid.Items.Count + 1))
-                            row.SubItems.Add(name)
-                            grid.Items.Add(row)
+                        ' Pages and Submitted (local date text) on both sides of a year end.
+                        For Each job In {(9, New Date(2025, 12, 31, 23, 0, 0)), (12, New Date(2026, 1, 2, 8, 0, 0)), (1, New Date(2025, 6, 15, 9, 0, 0))}
+                            grid.Items.Add(New ListViewItem({"", "", "", "", "", CStr(job.Item2), CStr(job.Item1)}))
                         Next
-                        Raise(grid, "OnColumnClick", New ColumnClickEventArgs(1))
-                        Assert.Equal({"alpha", "beta", "gamma"}, grid.Items.Cast(Of ListViewItem).Select(Function(i) i.SubItems(1).Text))
-                        Raise(grid, "OnColumnClick", New ColumnClickEventArgs(1))
-                        Assert.Equal({"gamma", "beta", "alpha"}, grid.Items.Cast(Of ListViewItem).Select(Function(i) i.SubItems(1).Text))
+                        Raise(grid, "OnColumnClick", New ColumnClickEventArgs(6))
+                        Assert.Equal({"1", "9", "12"}, pages())
+                        Raise(grid, "OnColumnClick", New ColumnClickEventArgs(6))
+                        Assert.Equal({"12", "9", "1"}, pages())
+                        Raise(grid, "OnColumnClick", New ColumnClickEventArgs(5))
+                        Assert.Equal({"1", "9", "12"}, pages())
                         grid.Items.Clear()
                     End Sub)
     End Sub
