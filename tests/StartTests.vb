@@ -1,6 +1,6 @@
 Imports System.Reflection
 
-''' <summary>J1 start, J8 sort, J20 what closing saves.</summary>
+''' <summary>J1 start, J8 sort, J18 settings backup and restore, J20 what closing saves.</summary>
 Public Class StartTests
 
     Private Shared Sub Raise(ByVal target As Control, ByVal method As String, ByVal args As EventArgs)
@@ -64,6 +64,26 @@ Public Class StartTests
                         Assert.Equal("Automatic", My.Settings.Cleanup)
                         Assert.Equal(0.25D, My.Settings.PaymentsCostColor)
                         Assert.Equal("123", My.Settings.PrintQueueColumnWidth.Split("|"c)(1))
+                    End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub BackupThenRestoreBringsBackTheBackedUpSettings()
+        Dim backup = Path.Combine(UiHost.NewFolder(), "user.config")
+        UiHost.OnUi(Sub()
+                        Main.cmbServer.Text = "SERVER7"
+                        Main.cmbCleanup.Text = "Timed"
+                        UiHost.Answer(backup)
+                        Main.BackupSettings()
+                        Assert.Contains("<value>SERVER7</value>", File.ReadAllText(backup))
+                        My.Settings.Server = "SERVER8"
+                        My.Settings.Cleanup = "Off"
+                        My.Settings.Save()
+                        UiHost.Answer(backup)
+                        Main.RestoreSettings()
+                        Assert.Equal("SERVER7", My.Settings.Server)
+                        Assert.Equal("Timed", My.Settings.Cleanup)
+                        Assert.Contains("Restored from " & backup, UiHost.Seen)
                     End Sub)
     End Sub
 End Class
