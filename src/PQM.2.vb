@@ -550,14 +550,14 @@ Partial Public Class PQM
         End If
     End Sub
 
-    Private Sub grdMyQueue_KeyDown(sender As Object, e As KeyEventArgs) Handles grdMyQueue.KeyDown
+    Private Sub grdMyQueue_PreviewKeyDown(sender As Object, e As PreviewKeyDownEventArgs) Handles grdMyQueue.PreviewKeyDown
         If e.KeyCode = Keys.Down And grdMyQueue.SelectedItems.Count > 0 Then
             If (grdMyQueue.SelectedItems(0).Index > 1 And grdMyQueue.SelectedItems(0).Index < grdMyQueue.Items.Count - 1) Then
-                ' A copy is inserted two places down before the original is removed, so the row
-                ' ends one place lower with the copy selected.
-                Dim lvi As ListViewItem = CType(grdMyQueue.SelectedItems(0).Clone(), ListViewItem)
-                grdMyQueue.Items.Insert(grdMyQueue.SelectedIndices(0) + 2, lvi)
-                grdMyQueue.Items(grdMyQueue.SelectedItems(0).Index).Remove()
+                ' The row is taken out and put back one place lower, still selected.
+                Dim lvi As ListViewItem = grdMyQueue.SelectedItems(0)
+                Dim index As Integer = lvi.Index
+                lvi.Remove()
+                grdMyQueue.Items.Insert(index + 1, lvi)
                 lvi.Selected = True
             End If
         End If
@@ -566,9 +566,9 @@ Partial Public Class PQM
     Private Sub grdMyQueue_KeyUp(sender As Object, e As KeyEventArgs) Handles grdMyQueue.KeyUp
         If e.KeyCode = Keys.Up And grdMyQueue.SelectedItems.Count > 0 Then
             If (grdMyQueue.SelectedItems(0).Index > 1) Then
-                Dim lvi As ListViewItem = CType(grdMyQueue.Items(grdMyQueue.SelectedItems(0).Index + 1).Clone(), ListViewItem)
+                Dim lvi As ListViewItem = grdMyQueue.Items(grdMyQueue.SelectedItems(0).Index + 1)
+                lvi.Remove()
                 grdMyQueue.Items.Insert(grdMyQueue.SelectedIndices(0), lvi)
-                grdMyQueue.Items(grdMyQueue.SelectedItems(0).Index + 1).Remove()
                 grdMyQueue.SelectedItems.Clear()
                 lvi.Selected = True
                 lvi.Focused = True

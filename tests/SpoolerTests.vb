@@ -186,12 +186,21 @@ Public Class SpoolerTests
                         Main.DeleteJobToolStripMenuItem.PerformClick()
                         Assert.Equal("Queued", Row(Main.grdPrinterQueue, jobs(1)).SubItems(2).Text)
                         Assert.Equal({"Print", "Print", "Print", "Print", "Delete"}, Main.grdMyQueue.Items.Cast(Of ListViewItem).Select(Function(i) i.SubItems(1).Text))
-                        ' My Queue: job 4 moves down below job 5, then job 5 is removed.
+                        ' My Queue: job 4 moves down below job 5 and back up, then job 5 is removed.
                         Main.grdMyQueue.Items(2).Selected = True
-                        Main.GetType().GetMethod("grdMyQueue_KeyDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(Main, {Main.grdMyQueue, New KeyEventArgs(Keys.Down)})
+                        Main.GetType().GetMethod("grdMyQueue_PreviewKeyDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(Main, {Main.grdMyQueue, New PreviewKeyDownEventArgs(Keys.Down)})
                         Assert.Equal(String.Join(" ", jobs(0), jobs(2), jobs(4), jobs(3), jobs(1)), Ids(Main.grdMyQueue))
+                        ' The moved row's columns are laid out, and so drawn, on its own line.
+                        Assert.Equal(Main.grdMyQueue.SelectedItems(0).Bounds.Y, Main.grdMyQueue.SelectedItems(0).SubItems(1).Bounds.Y)
+                        ' Up is handled after the list has moved the selection to the row above.
                         Main.grdMyQueue.SelectedItems.Clear()
                         Main.grdMyQueue.Items(2).Selected = True
+                        Main.GetType().GetMethod("grdMyQueue_KeyUp", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(Main, {Main.grdMyQueue, New KeyEventArgs(Keys.Up)})
+                        Assert.Equal(String.Join(" ", jobs(0), jobs(2), jobs(3), jobs(4), jobs(1)), Ids(Main.grdMyQueue))
+                        Assert.Equal(jobs(3), Main.grdMyQueue.SelectedItems(0).Text)
+                        Assert.Equal(Main.grdMyQueue.SelectedItems(0).Bounds.Y, Main.grdMyQueue.SelectedItems(0).SubItems(1).Bounds.Y)
+                        Main.grdMyQueue.SelectedItems.Clear()
+                        Main.grdMyQueue.Items(3).Selected = True
                         Main.RemoveJobToolStripMenuItem.PerformClick()
                     End Sub)
         WaitFor(Function() Main.StatusStrip.Items(3).Text = "Queued: 3")
