@@ -207,6 +207,7 @@ Module Database
         'if threre is no sourcequery then prompt for it
         'if sourcedb and destinationdb are the same then the process fails
 
+        Dim sourcecon As OleDbConnection = Nothing, destcon As OleDbConnection = Nothing
         Try
 
             'the database (the software version) should not be open when using this function
@@ -259,8 +260,8 @@ Module Database
                 sourcequery = rtrn
             End If
 
-            Dim sourcecon As New OleDbConnection("PROVIDER=Microsoft.ACE.OLEDB.12.0;Data Source = " & sourcedb)
-            Dim destcon As New OleDbConnection("PROVIDER=Microsoft.ACE.OLEDB.12.0;Data Source = " & destinationdb)
+            sourcecon = New OleDbConnection("PROVIDER=Microsoft.ACE.OLEDB.12.0;Data Source = " & sourcedb)
+            destcon = New OleDbConnection("PROVIDER=Microsoft.ACE.OLEDB.12.0;Data Source = " & destinationdb)
             Dim SourceDataAdapter As OleDb.OleDbDataAdapter = New OleDb.OleDbDataAdapter(sourcequery, sourcecon)
             Dim SourceRows As DataTable = New DataTable()
             ' With zero source rows no INSERT runs, and the function still returns True.
@@ -312,6 +313,10 @@ Module Database
         Catch ex As Exception
             MsgBox("Migrate Error: " & ex.Message, CType(vbCritical + vbOKOnly, MsgBoxStyle), PQM.Text)
             Return (False)
+        Finally
+            ' A failed copy leaves neither database file held open.
+            If sourcecon IsNot Nothing Then sourcecon.Close()
+            If destcon IsNot Nothing Then destcon.Close()
         End Try
 
   
@@ -345,10 +350,10 @@ Module Database
 
             Dim updqry As String = "UPDATE PQM_Log SET "
             ' Access reads #...# date literals as month/day/year whatever the locale, so the time
-            ' is fixed to that pattern; 3 Feb 2024 14:05:09 becomes #2/3/2024 14:05:09#. The ?
-            ' marks are filled by position, not by name.
-            whereclause = " WHERE JobID=? and TimeSubmitted=#" & Convert.ToDateTime(myitem.SubItems(5).Text).ToString("M/d/yyyy HH:mm:ss") & "# and Server=? and Queue=?"
-            qry = "Select * from PQM_Log WHERE JobID=? and TimeSubmitted=#" & Convert.ToDateTime(myitem.SubItems(5).Text).ToString("M/d/yyyy HH:mm:ss") & "# and Server=? and Queue=?"
+            ' is fixed to that pattern with the invariant culture's separators; 3 Feb 2024 14:05:09
+            ' becomes #2/3/2024 14:05:09#. The ? marks are filled by position, not by name.
+            whereclause = " WHERE JobID=? and TimeSubmitted=#" & Convert.ToDateTime(myitem.SubItems(5).Text).ToString("M/d/yyyy HH:mm:ss", Globalization.CultureInfo.InvariantCulture) & "# and Server=? and Queue=?"
+            qry = "Select * from PQM_Log WHERE JobID=? and TimeSubmitted=#" & Convert.ToDateTime(myitem.SubItems(5).Text).ToString("M/d/yyyy HH:mm:ss", Globalization.CultureInfo.InvariantCulture) & "# and Server=? and Queue=?"
             Dim cmd As OleDbCommand = New OleDbCommand(qry, DBcon)
             AddJobLogKeys(cmd, id, myserver, myqueue)
             Dim rw As OleDbDataReader = cmd.ExecuteReader
@@ -417,10 +422,10 @@ Module Database
                     qry = qry & ", Pages=" & Convert.ToInt32(myitem.SubItems(6).Text)
                     qry = qry & ", Copies=" & Convert.ToInt32(myitem.SubItems(7).Text)
                     ' A size of zero or less leaves the stored JobSize as it was.
-                    If Convert.ToDouble(myitem.SubItems(8).Text) > 0 Then qry = qry & ", JobSize=" & Convert.ToDouble(myitem.SubItems(8).Text)
+                    If Convert.ToDouble(myitem.SubItems(8).Text) > 0 Then qry = qry & ", JobSize=" & Convert.ToDouble(myitem.SubItems(8).Text).ToString(Globalization.CultureInfo.InvariantCulture)
                     qry = qry & ", Duplex=" & Convert.ToBoolean(myitem.SubItems(10).Text)
                     qry = qry & ", Color=" & Convert.ToBoolean(myitem.SubItems(11).Text)
-                    qry = qry & ", Updated=#" & Now.ToString("M/d/yyyy HH:mm:ss") & "#"
+                    qry = qry & ", Updated=#" & Now.ToString("M/d/yyyy HH:mm:ss", Globalization.CultureInfo.InvariantCulture) & "#"
                     qry = qry & whereclause
                     Dim cmdupd As OleDbCommand = New OleDbCommand(qry, DBcon)
                     cmdupd.Parameters.AddWithValue("@Description", myitem.SubItems(1).Text)
@@ -431,23 +436,23 @@ Module Database
                     cmdupd.ExecuteNonQuery()
                 Case "Deleted"
                     qry = updqry
-                    qry = qry & "Deleted=#" & Now.ToString("M/d/yyyy HH:mm:ss") & "#"
-                    qry = qry & ", Updated=#" & Now.ToString("M/d/yyyy HH:mm:ss") & "#"
+                    qry = qry & "Deleted=#" & Now.ToString("M/d/yyyy HH:mm:ss", Globalization.CultureInfo.InvariantCulture) & "#"
+                    qry = qry & ", Updated=#" & Now.ToString("M/d/yyyy HH:mm:ss", Globalization.CultureInfo.InvariantCulture) & "#"
                     qry = qry & whereclause
                     Dim cmdupd As OleDbCommand = New OleDbCommand(qry, DBcon)
                     AddJobLogKeys(cmdupd, id, myserver, myqueue)
                     cmdupd.ExecuteNonQuery()
                 Case "Removed"
                     qry = updqry
-                    qry = qry & "Updated=#" & Now.ToString("M/d/yyyy HH:mm:ss") & "#"
+                    qry = qry & "Updated=#" & Now.ToString("M/d/yyyy HH:mm:ss", Globalization.CultureInfo.InvariantCulture) & "#"
                     qry = qry & whereclause
                     Dim cmdupd As OleDbCommand = New OleDbCommand(qry, DBcon)
                     AddJobLogKeys(cmdupd, id, myserver, myqueue)
                     cmdupd.ExecuteNonQuery()
                 Case "Resumed"
                     qry = updqry
-                    qry = qry & "Resumed=#" & Now.ToString("M/d/yyyy HH:mm:ss") & "#"
-                    qry = qry & ", Updated=#" & Now.ToString("M/d/yyyy HH:mm:ss") & "#"
+                    qry = qry & "Resumed=#" & Now.ToString("M/d/yyyy HH:mm:ss", Globalization.CultureInfo.InvariantCulture) & "#"
+                    qry = qry & ", Updated=#" & Now.ToString("M/d/yyyy HH:mm:ss", Globalization.CultureInfo.InvariantCulture) & "#"
                     qry = qry & whereclause
                     Dim cmdupd As OleDbCommand = New OleDbCommand(qry, DBcon)
                     AddJobLogKeys(cmdupd, id, myserver, myqueue)
@@ -455,7 +460,7 @@ Module Database
                 Case "Comments"
                     qry = updqry
                     qry = qry & "Comments=?"
-                    qry = qry & ", Updated=#" & Now.ToString("M/d/yyyy HH:mm:ss") & "#"
+                    qry = qry & ", Updated=#" & Now.ToString("M/d/yyyy HH:mm:ss", Globalization.CultureInfo.InvariantCulture) & "#"
                     qry = qry & whereclause
                     Dim cmdupd As OleDbCommand = New OleDbCommand(qry, DBcon)
                     cmdupd.Parameters.AddWithValue("@Comments", myitem.SubItems(12).Text)
@@ -464,7 +469,7 @@ Module Database
                 Case "Cancel"
                     qry = updqry
                     qry = qry & "Resumed=NULL"
-                    qry = qry & ", Updated=#" & Now.ToString("M/d/yyyy HH:mm:ss") & "#"
+                    qry = qry & ", Updated=#" & Now.ToString("M/d/yyyy HH:mm:ss", Globalization.CultureInfo.InvariantCulture) & "#"
                     qry = qry & ", Deleted=NULL"
                     qry = qry & whereclause
                     Dim cmdupd As OleDbCommand = New OleDbCommand(qry, DBcon)
@@ -726,10 +731,11 @@ Module Database
             If Left(mycspart, 2) = "ID" Then mycspart = "*" & mycspart
             mycsv = mycspart & ControlChars.NewLine
 
+            ' Each value is quoted, its quotes doubled, so a comma or line break stays in its field.
             For Each myitem In mygrid.Items
-                mycspart = myitem.Text & ","
+                mycspart = """" & Replace(myitem.Text, """", """""") & ""","
                 For cntr = 1 To mygrid.Columns.Count - 1
-                    mycspart = mycspart & myitem.SubItems(cntr).Text & ","
+                    mycspart = mycspart & """" & Replace(myitem.SubItems(cntr).Text, """", """""") & ""","
                 Next
                 mycsv = mycsv & mycspart & ControlChars.NewLine
             Next

@@ -33,29 +33,31 @@ Public Class Favorites
             DBCommandString = "INSERT INTO PQM_Favorites (Description,Server,Queue,Monitor,AutoQueue,Cleanup,CleanupMode,CleanupTime,CleanupOld,CleanupOldTime,CleanupLarge,CleanupLargeSize,Payments,PaymentsCostColor,PaymentsCostBW,Reports,PaymentsRequireCust,PaymentsRoundCash)"
             DBCommandString = DBCommandString & " VALUES ("
 
-            ' OleDb binds parameters by position, so this single ? takes the first parameter added
+            ' OleDb binds parameters by position, so each ? takes the parameter added in that place
             ' whatever its name.
             DBCommandString = DBCommandString & "?,"
 
-            DBCommandString = DBCommandString & "'" & My.Settings.Server & "',"
-            DBCommandString = DBCommandString & "'" & My.Settings.Queue & "',"
-            DBCommandString = DBCommandString & My.Settings.Monitor & ","
-            DBCommandString = DBCommandString & My.Settings.AutoQueue & ","
-            DBCommandString = DBCommandString & "'" & My.Settings.Cleanup & "',"
-            DBCommandString = DBCommandString & "'" & My.Settings.CleanupMode & "',"
-            DBCommandString = DBCommandString & "'" & My.Settings.CleanupTime & "',"
-            DBCommandString = DBCommandString & My.Settings.CleanupOld & ","
-            DBCommandString = DBCommandString & "'" & My.Settings.CleanupOldTime & "',"
-            DBCommandString = DBCommandString & My.Settings.CleanupLarge & ","
-            DBCommandString = DBCommandString & "'" & My.Settings.CleanupLargeSize & "',"
-            DBCommandString = DBCommandString & "'" & My.Settings.Payments & "',"
-            DBCommandString = DBCommandString & "'" & My.Settings.PaymentsCostColor & "',"
-            DBCommandString = DBCommandString & "'" & My.Settings.PaymentsCostBW & "',"
-            DBCommandString = DBCommandString & "'" & My.Settings.Reports & "',"
-            DBCommandString = DBCommandString & My.Settings.PaymentsRequireCust & ","
-            DBCommandString = DBCommandString & My.Settings.PaymentsRoundCash & ")"
+            DBCommandString = DBCommandString & "?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?)"
             DBCommand = New OleDb.OleDbCommand(DBCommandString, DBcon)
             DBCommand.Parameters.AddWithValue("@Description", value)
+            DBCommand.Parameters.AddWithValue("@Server", My.Settings.Server)
+            DBCommand.Parameters.AddWithValue("@Queue", My.Settings.Queue)
+            DBCommand.Parameters.AddWithValue("@Monitor", My.Settings.Monitor)
+            DBCommand.Parameters.AddWithValue("@AutoQueue", My.Settings.AutoQueue)
+            DBCommand.Parameters.AddWithValue("@Cleanup", My.Settings.Cleanup)
+            DBCommand.Parameters.AddWithValue("@CleanupMode", My.Settings.CleanupMode)
+            ' Kept as local text, as Open_Favourite reads it back.
+            DBCommand.Parameters.AddWithValue("@CleanupTime", CStr(My.Settings.CleanupTime))
+            DBCommand.Parameters.AddWithValue("@CleanupOld", My.Settings.CleanupOld)
+            DBCommand.Parameters.AddWithValue("@CleanupOldTime", My.Settings.CleanupOldTime)
+            DBCommand.Parameters.AddWithValue("@CleanupLarge", My.Settings.CleanupLarge)
+            DBCommand.Parameters.AddWithValue("@CleanupLargeSize", My.Settings.CleanupLargeSize)
+            DBCommand.Parameters.AddWithValue("@Payments", My.Settings.Payments)
+            DBCommand.Parameters.AddWithValue("@PaymentsCostColor", CStr(My.Settings.PaymentsCostColor))
+            DBCommand.Parameters.AddWithValue("@PaymentsCostBW", CStr(My.Settings.PaymentsCostBW))
+            DBCommand.Parameters.AddWithValue("@Reports", My.Settings.Reports)
+            DBCommand.Parameters.AddWithValue("@PaymentsRequireCust", My.Settings.PaymentsRequireCust)
+            DBCommand.Parameters.AddWithValue("@PaymentsRoundCash", My.Settings.PaymentsRoundCash)
             DBCommand.ExecuteNonQuery()
             Refresh_Favourites()
         Catch Except As Exception

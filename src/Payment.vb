@@ -8,11 +8,15 @@ Public Class Payment
         ' shows the same server and queue.
         If txtServer.Text = PQM.cmbServer.Text And txtQueue.Text = PQM.cmbQueues.Text Then
             'delete
-            Try
-                For Each job In lstPaidJobs.CheckedItems
-                    PQM.PrintJobs(PQM.grdPrinterQueue.FindItemWithText(job.Text))
-                Next
-            Catch : End Try
+            ' Each job is found by its whole ID in the first column, and one that is gone is
+            ' named while the others are still queued.
+            For Each job In lstPaidJobs.CheckedItems
+                Try
+                    PQM.PrintJobs(PQM.grdPrinterQueue.FindItemWithText(job.Text, False, 0, False))
+                Catch
+                    MsgBox("Job " & job.Text & " is no longer listed and was not queued for printing.", MsgBoxStyle.Critical, PQM.Text)
+                End Try
+            Next
         End If
         Me.DialogResult = Windows.Forms.DialogResult.OK
         Me.Close()
@@ -160,9 +164,10 @@ Public Class Payment
     End Function
 
     Public Function Pay()
+        Dim payTransaction As OleDb.OleDbTransaction = Nothing
         Try
-            ' Each statement runs on its own. If a later update throws, rows already written stay
-            ' and False is returned.
+            ' The statements run in one transaction. If a later update throws, nothing is kept,
+            ' the error is shown and False is returned.
             OpenDB()
             Dim sSQL As String
             Dim sqlWhere As String
@@ -196,6 +201,8 @@ Public Class Payment
             ' OleDb "?" parameters bind by position, so the AddWithValue order must follow the
             ' column order in the INSERT.
             Dim exec As New OleDb.OleDbCommand(sqlPayment, DBcon)
+            payTransaction = DBcon.BeginTransaction()
+            exec.Transaction = payTransaction
             exec.Parameters.AddWithValue("?", Customer)
             exec.Parameters.AddWithValue("?", Environment.UserName)
             exec.Parameters.AddWithValue("?", Environment.MachineName)
@@ -224,6 +231,7 @@ Public Class Payment
 
                 '############# Execute SQL statement #############
                 Dim exec2 As New OleDb.OleDbCommand(sqlPayment, DBcon)
+                exec2.Transaction = payTransaction
                 ' The SET parameters (Payment, Cost) come before the WHERE ones (JobID, Server,
                 ' Queue), matching their order in the SQL text.
                 exec2.Parameters.AddWithValue("?", payID)
@@ -234,9 +242,12 @@ Public Class Payment
                 exec2.ExecuteNonQuery()
             Next
 
+            payTransaction.Commit()
             Return True
 
         Catch ex As Exception
+            If payTransaction IsNot Nothing Then payTransaction.Rollback()
+            MsgBox("Payment: " & ex.Message, MsgBoxStyle.Critical, PQM.Text)
             Return False
         End Try
     End Function

@@ -1,8 +1,11 @@
 Public Class Reports
 
     Private Sub Reports_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
-        My.Settings.ReportsWidth = Me.Width
-        My.Settings.ReportsHeight = Me.Height
+        ' Only the normal window's size is kept, not a minimized or maximized one.
+        If Me.WindowState = FormWindowState.Normal Then
+            My.Settings.ReportsWidth = Me.Width
+            My.Settings.ReportsHeight = Me.Height
+        End If
         My.Settings.Save()
     End Sub
 

@@ -53,6 +53,17 @@ Public Class DatabaseTests
                         Assert.Equal({"urgent|1|1|1"}, Rows("SELECT Comments, Resumed IS NOT NULL, Deleted IS NOT NULL, Updated IS NOT NULL FROM PQM_Log"))
                         Database.UpdateJobLog(j, "Cancel", "SRV", "Q")
                         Assert.Equal({"1|1"}, Rows("SELECT Resumed IS NULL, Deleted IS NULL FROM PQM_Log"))
+                        ' Under a culture with other separators (07.03.2024 21:05:02, 0,5 MB) the job is
+                        ' still found and updated.
+                        Dim culture = Threading.Thread.CurrentThread.CurrentCulture
+                        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
+                        Dim k = Job(22, 2, 1, False, False)
+                        k.SubItems(8).Text = CStr(0.5)
+                        Database.UpdateJobLog(k, "Add", "SRV", "Q")
+                        k.SubItems(6).Text = "4"
+                        Database.UpdateJobLog(k, "Update", "SRV", "Q")
+                        Threading.Thread.CurrentThread.CurrentCulture = culture
+                        Assert.Equal({"4|0.5"}, Rows("SELECT Pages, JobSize FROM PQM_Log WHERE JobID = 22"))
                     End Sub)
     End Sub
 
@@ -88,6 +99,8 @@ Public Class DatabaseTests
                         Main.chkPaymentRequireCustomer.Checked = False
                         Main.grdPrinterQueue.Items.Clear()
                         Main.grdMyQueue.Items.Clear()
+                        ' Job 110, listed first and not paid for, begins with the ID of job 11.
+                        Main.grdPrinterQueue.Items.Add(Job(110, 1, 1, False, False))
                         For Each j In {Job(11, 4, 3, True, True), Job(12, 3, 1, False, False)}
                             Main.grdPrinterQueue.Items.Add(j).Selected = True
                             Database.UpdateJobLog(j, "Add", "SRV", "Q")
@@ -109,6 +122,25 @@ Public Class DatabaseTests
                         Assert.Equal({"11|" & 0.66D.ToString("c"), "12|" & 0.17D.ToString("c")}, Rows("SELECT L.JobID, L.Cost FROM PQM_Log L, PQM_Payments P WHERE L.Payment = P.PaymentID ORDER BY L.JobID"))
                         Assert.Equal({"11|Print", "12|Print"}, Main.grdMyQueue.Items.Cast(Of ListViewItem).Select(Function(i) i.Text & "|" & i.SubItems(1).Text).OrderBy(Function(t) t))
                         Main.grdMyQueue.Items.Clear()
+
+                        ' Job 11 leaves the queue before PAID: it is named, and job 12 is still queued.
+                        pay = My.MyProject.Forms.Payment
+                        pay.NewPayment()
+                        pay.Show()
+                        Main.grdPrinterQueue.FindItemWithText("11", False, 0, False).Remove()
+                        pay.OK_Button.PerformClick()
+                        Assert.Contains("Job 11 is no longer listed and was not queued for printing.", UiHost.Seen)
+                        Assert.Equal({"12"}, Main.grdMyQueue.Items.Cast(Of ListViewItem).Select(Function(i) i.Text))
+                        Main.grdMyQueue.Items.Clear()
+
+                        ' A payment whose job log cannot be written keeps nothing and says so.
+                        Execute("ALTER TABLE PQM_Log RENAME TO PQM_Log_Away")
+                        pay = My.MyProject.Forms.Payment
+                        pay.NewPayment()
+                        Assert.False(pay.Pay())
+                        Execute("ALTER TABLE PQM_Log_Away RENAME TO PQM_Log")
+                        Assert.StartsWith("Payment:", UiHost.Seen.Last())
+                        Assert.Equal(2, Rows("SELECT ID FROM PQM_Payments").Length)
                         Main.grdPrinterQueue.Items.Clear()
                     End Sub)
     End Sub
@@ -120,7 +152,9 @@ Public Class DatabaseTests
         Dim htm = Path.Combine(UiHost.NewFolder(), "r.htm")
         UiHost.OnUi(Sub()
                         Main.ReportAdmin = False
-                        Database.UpdateJobLog(Job(31, 4, 2, False, False), "Add", "SRV", "Q")
+                        Dim j = Job(31, 4, 2, False, False)
+                        j.SubItems(1).Text = "Smith, ""Q1"".doc"
+                        Database.UpdateJobLog(j, "Add", "SRV", "Q")
                         Dim r = My.MyProject.Forms.Reports
                         r.Show()
                         Assert.Equal("0 - <New Report>", r.cmbReports.Items(0))
@@ -137,21 +171,22 @@ Public Class DatabaseTests
                         r.cmbReports.SelectedIndex = 0
                         r.txtTitle.Text = "Mine"
                         r.txtDescription.Text = "Servers"
-                        r.txtSQL.Text = "SELECT Server FROM PQM_Log"
+                        r.txtSQL.Text = "SELECT Server, Description FROM PQM_Log"
                         r.btnAddReport.PerformClick()
                         r.cmbReports.SelectedIndex = r.cmbReports.Items.Count - 1
                         Assert.True(r.btnUpdateReport.Enabled)
                         r.txtTitle.Text = "Mine 2"
                         r.btnUpdateReport.PerformClick()
-                        Assert.Equal({"|Mine 2|SELECT Server FROM PQM_Log"}, Rows("SELECT Code, Title, SQL FROM PQM_Reports WHERE Title LIKE 'Mine%'"))
+                        Assert.Equal({"|Mine 2|SELECT Server, Description FROM PQM_Log"}, Rows("SELECT Code, Title, SQL FROM PQM_Reports WHERE Title LIKE 'Mine%'"))
 
                         r.btnRunReport.PerformClick()
                         UiHost.Answer(csv, DialogResult.No)
                         r.mnuExportCSV.PerformClick()
-                        Assert.Equal("Server," & vbLf & "SRV,", File.ReadAllText(csv).Trim().Replace(vbCr, ""))
+                        ' A value's comma and quotes stay in its field.
+                        Assert.Equal("Server,Description," & vbLf & """SRV"",""Smith, """"Q1"""".doc"",", File.ReadAllText(csv).Trim().Replace(vbCr, ""))
                         UiHost.Answer(htm, DialogResult.No)
                         r.mnuExportHTML.PerformClick()
-                        Assert.Contains("<th>Server</th></tr><tr><td>SRV</td></tr>", File.ReadAllText(htm))
+                        Assert.Contains("<th>Description</th></tr><tr><td>SRV</td><td>Smith, ""Q1"".doc</td></tr>", File.ReadAllText(htm))
 
                         r.cmbReports.SelectedIndex = r.cmbReports.Items.Count - 1
                         r.btnDeleteReport.PerformClick()
@@ -167,7 +202,7 @@ Public Class DatabaseTests
         UiHost.OnUi(Sub()
                         Main.grdMyQueue.Items.Clear()
                         Main.cmbServer.Text = "SRV"
-                        Main.cmbQueues.Text = "Q"
+                        Main.cmbQueues.Text = "Ann's Q"
                         Main.cmbPayments.Text = "Pages Printed"
                         Main.txtPaymentsColor.Text = "0.25"
                         Dim f = My.MyProject.Forms.Favorites
@@ -196,6 +231,7 @@ Public Class DatabaseTests
                         My.Settings.Payments = "Off"
                         Assert.True(f.Open_Favourite())
                         Assert.Equal("SRV", My.Settings.Server)
+                        Assert.Equal("Ann's Q", My.Settings.Queue)
                         Assert.Equal("Pages Printed", My.Settings.Payments)
                         Assert.Equal(0.25D, My.Settings.PaymentsCostColor)
                     End Sub)

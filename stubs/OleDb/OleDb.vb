@@ -1,9 +1,9 @@
 ' Stand-in for System.Data.OleDb with the Microsoft.ACE.OLEDB.12.0 provider (an Access .accdb
-' file): the connection, command, reader, data adapter and command builder members the program
-' calls, handed on to SQLite through Mono.Data.Sqlite. The SQL stays as the program writes it
-' except where Access and SQLite differ for its statements: #M/d/yyyy HH:mm:ss# date literals and
-' a table-qualified column in UPDATE ... SET. [Names], ? marks by position and True/False are
-' SQLite's too.
+' file): the connection, transaction, command, reader, data adapter and command builder members
+' the program calls, handed on to SQLite through Mono.Data.Sqlite. The SQL stays as the program
+' writes it except where Access and SQLite differ for its statements: #M/d/yyyy HH:mm:ss# date
+' literals and a table-qualified column in UPDATE ... SET. [Names], ? marks by position and
+' True/False are SQLite's too.
 Namespace Global.System.Data.OleDb
 
     Public Class OleDbConnection
@@ -44,6 +44,26 @@ Namespace Global.System.Data.OleDb
         Public Sub Close()
             Sqlite.Close()
         End Sub
+
+        Public Function BeginTransaction() As OleDbTransaction
+            Return New OleDbTransaction(Sqlite.BeginTransaction())
+        End Function
+    End Class
+
+    Public Class OleDbTransaction
+        Friend ReadOnly Sqlite As Mono.Data.Sqlite.SqliteTransaction
+
+        Friend Sub New(transaction As Mono.Data.Sqlite.SqliteTransaction)
+            Sqlite = transaction
+        End Sub
+
+        Public Sub Commit()
+            Sqlite.Commit()
+        End Sub
+
+        Public Sub Rollback()
+            Sqlite.Rollback()
+        End Sub
     End Class
 
     Public Class OleDbCommand
@@ -54,6 +74,13 @@ Namespace Global.System.Data.OleDb
             Sqlite = New Mono.Data.Sqlite.SqliteCommand(ToSqlite(cmdText), connection.Sqlite)
             Parameters = New OleDbParameterCollection(Sqlite.Parameters)
         End Sub
+
+        ' As in OleDb, a command on a connection with a transaction must name it.
+        Public WriteOnly Property Transaction As OleDbTransaction
+            Set(value As OleDbTransaction)
+                Sqlite.Transaction = value.Sqlite
+            End Set
+        End Property
 
         Public Function ExecuteReader() As OleDbDataReader
             Return New OleDbDataReader(Sqlite.ExecuteReader())
