@@ -156,7 +156,8 @@ Partial Public Class PQM
                 .FileName = "user.config"
                 .Filter = "Config Files|*.config"
                 .InitialDirectory = Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData) & "\PrintQueueManager"
-                .ShowDialog()
+                ' Cancel backs up nothing.
+                If .ShowDialog() <> DialogResult.OK Then Return True
             End With
             If SaveFileDialog1.FileName <> "" Then BackupPath = SaveFileDialog1.FileName
 
@@ -187,7 +188,8 @@ Partial Public Class PQM
                 .FileName = "user.config"
                 .Filter = "Config Files|*.config"
                 .InitialDirectory = Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData) & "\PrintQueueManager"
-                .ShowDialog()
+                ' Cancel restores nothing.
+                If .ShowDialog() <> DialogResult.OK Then Return True
             End With
             If OpenFileDialog1.FileName <> "" Then BackupPath = OpenFileDialog1.FileName
 
@@ -303,7 +305,9 @@ Partial Public Class PQM
 
             For Each ThisQueue As System.Printing.PrintQueue In qs
                 cmbQueues.Items.Add(ThisQueue.Name)
+                ThisQueue.Dispose()
             Next
+            ps.Dispose()
 
             If DatabaseToolStripMenuItem.Enabled = True Then
                 LoadServers(cmbServer)
@@ -327,6 +331,7 @@ Partial Public Class PQM
             ' An empty share name means the queue is not shared, so the field is left blank rather
             ' than showing "\\server\".
             If myqueue.ShareName = "" Then txtShare.Text = ""
+            myqueue.Dispose() : std.Dispose()
             UpdatePrinter(cmbQueues.Text)
             Return True
 
@@ -412,12 +417,15 @@ Partial Public Class PQM
                         ' Jobs are logged only while monitoring is on.
                         UpdateJobLog(i, "Add", cmbServer.Text, cmbQueues.Text)
                     End If
-                Else
+                ElseIf MyJob.Text <> CStr(job.JobIdentifier) Then
+                    ' A job listed already, as AutoQueue lists them, is held again; the job that
+                    ' AutoQueue released goes on.
                     job.Resume()
                     job.Pause()
                 End If
 
             Next
+            pq.Dispose() : ps.Dispose()
 
             Return True
 

@@ -68,6 +68,7 @@ Partial Public Class PQM
                         Job.Pause()
                     End If
                 Next
+                myQueue.Dispose() : myServer.Dispose()
 
                 AutoQueueTimer.Enabled = True
                 ' Placeholder head row. The tick handler always works on row 0, and this row has
@@ -78,11 +79,12 @@ Partial Public Class PQM
                 QueueTabs.SelectedTab = TabPrintQueue
             Else 'STOPPING AUTOQUEUE
                 If grdMyQueue.Items.Count > 0 Then
-                    ' Setting Checked back to True raises CheckedChanged again. The start branch
-                    ' then runs once more, re-pausing the printer and adding another placeholder
-                    ' row, before Exit Sub.
+                    ' Nothing has changed yet, so Checked is set back to True without running the
+                    ' start branch again, which would pause the printer and the released job.
                     If MsgBox("Your My Queue contains pending actions." & vbCrLf & "Are you sure you want to clear these?", MsgBoxStyle.YesNo, Me.Text) = MsgBoxResult.No Then
+                        RemoveHandler chkAutoQueue.CheckedChanged, AddressOf chkAutoQueue_CheckedChanged
                         chkAutoQueue.Checked = True
+                        AddHandler chkAutoQueue.CheckedChanged, AddressOf chkAutoQueue_CheckedChanged
                         chkMonitor.Checked = True
                         Exit Sub
                     Else
@@ -155,8 +157,10 @@ Partial Public Class PQM
                 Dim CurrentError As Boolean = False
                 For Each Job As System.Printing.PrintSystemJobInfo In myQueue.GetPrintJobInfoCollection
                     If Job.JobIdentifier = MyJob.Text Then CurrentJob = True
-                    If Job.JobStatus = System.Printing.PrintJobStatus.Printed Or Job.JobStatus = System.Printing.PrintJobStatus.Printed + System.Printing.PrintJobStatus.Paused Or Job.JobStatus = System.Printing.PrintJobStatus.Error Then CurrentError = True
+                    ' Only the released job's own printed or error state ends it.
+                    If Job.JobIdentifier = MyJob.Text And (Job.JobStatus = System.Printing.PrintJobStatus.Printed Or Job.JobStatus = System.Printing.PrintJobStatus.Printed + System.Printing.PrintJobStatus.Paused Or Job.JobStatus = System.Printing.PrintJobStatus.Error) Then CurrentError = True
                 Next
+                myQueue.Dispose() : myServer.Dispose()
                 ' A job no longer in the queue counts as finished. The printer is paused again and
                 ' MyJob cleared so the next tick takes the next row.
                 If CurrentJob = False Then
@@ -243,8 +247,9 @@ Partial Public Class PQM
                 btnLoadJobs.Enabled = True
                 btnLoadQueues.Enabled = True
                 ' Unchecking runs the AutoQueue stop branch. That may prompt and check both boxes
-                ' again.
+                ' again, and then monitoring goes on as it was.
                 chkAutoQueue.Checked = False
+                If chkAutoQueue.Checked = True Then Exit Sub
                 chkAutoQueue.Enabled = False
                 ToolStripMenuJobLine.Visible = False
                 AddCommentToolStripMenuItem.Visible = False

@@ -33,6 +33,7 @@ Partial Public Class PQM
                     p.Resume()
                 End If
             Next
+            pQueueOpen.Dispose() : pServer.Dispose()
         Catch ex As Exception
             MsgBox("Resume Job: " & ex.Message, MsgBoxStyle.Critical, Me.Text)
         End Try
@@ -53,6 +54,7 @@ Partial Public Class PQM
                     p.Pause()
                 End If
             Next
+            pQueueOpen.Dispose() : pServer.Dispose()
         Catch ex As Exception
             MsgBox("Pause Job: " & ex.Message, MsgBoxStyle.Critical, Me.Text)
         End Try
@@ -70,8 +72,10 @@ Partial Public Class PQM
                     p.Cancel()
                 End If
             Next
+            pQueueOpen.Dispose() : pServer.Dispose()
         Catch ex As Exception
             MsgBox("Delete Job: " & ex.Message, MsgBoxStyle.Critical, Me.Text)
+            Return False
         End Try
         Return True
     End Function
@@ -139,9 +143,11 @@ Partial Public Class PQM
         ' the job is only added to the local list.
         If chkAutoQueue.Checked = False Then
             ' This branch has no Try. A missing row or a failed log write therefore raises to the
-            ' caller, although DeleteJob handles its own errors.
-            DeleteJob(grdPrinterQueue.FindItemWithText(JobID, False, 0, False).Text)
-            Database.UpdateJobLog(jobitem, "Deleted", cmbServer.Text, cmbQueues.Text)
+            ' caller, although DeleteJob handles its own errors; a job it failed to cancel is not
+            ' logged as deleted.
+            If DeleteJob(grdPrinterQueue.FindItemWithText(JobID, False, 0, False).Text) Then
+                Database.UpdateJobLog(jobitem, "Deleted", cmbServer.Text, cmbQueues.Text)
+            End If
         Else
             Try
                 Dim thisItem As New ListViewItem()

@@ -1127,7 +1127,7 @@ Partial Class PQM
         Me.Controls.Add(Me.cmbQueues)
         Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
         Me.MainMenuStrip = Me.mnuMain
-        Me.Name = Me.Text
+        Me.Name = "PQM"
         Me.Text = "Print Queue Manager 6"
         Me.QueueTabs.ResumeLayout(False)
         Me.TabPrintQueue.ResumeLayout(False)

@@ -18,7 +18,9 @@ Partial Public Class PQM
 
 #Region "Monitor events"
 
+    ' The monitor raises its events on its own thread; each is handled again on the UI thread.
     Private Sub PrinterMonitorComponent1_JobAdded(sender As Object, e As PrinterQueueWatch.PrintJobEventArgs) Handles PrinterMonitorComponent1.JobAdded
+        If InvokeRequired Then Invoke(New MethodInvoker(Sub() PrinterMonitorComponent1_JobAdded(sender, e))) : Return
         Trace.TraceInformation("Job added " & e.PrintJob.JobId & " called " & e.PrintJob.Document & " on " & e.PrintJob.PrinterName)
         Control.CheckForIllegalCrossThreadCalls = False
         ' Events for any queue other than the one selected in cmbQueues are traced but otherwise
@@ -29,6 +31,7 @@ Partial Public Class PQM
     End Sub
 
     Private Sub PrinterMonitorComponent1_JobDeleted(sender As Object, e As PrinterQueueWatch.PrintJobEventArgs) Handles PrinterMonitorComponent1.JobDeleted
+        If InvokeRequired Then Invoke(New MethodInvoker(Sub() PrinterMonitorComponent1_JobDeleted(sender, e))) : Return
         Trace.TraceInformation("Job deleted " & e.PrintJob.JobId & " called " & e.PrintJob.Document & " on " & e.PrintJob.PrinterName)
         Control.CheckForIllegalCrossThreadCalls = False
 
@@ -38,6 +41,7 @@ Partial Public Class PQM
     End Sub
 
     Private Sub PrinterMonitorComponent1_JobSet(sender As Object, e As PrinterQueueWatch.PrintJobEventArgs) Handles PrinterMonitorComponent1.JobSet
+        If InvokeRequired Then Invoke(New MethodInvoker(Sub() PrinterMonitorComponent1_JobSet(sender, e))) : Return
         Trace.TraceInformation("Job Set " & e.PrintJob.JobId & " called " & e.PrintJob.Document & " on " & e.PrintJob.PrinterName)
         Control.CheckForIllegalCrossThreadCalls = False
 
@@ -51,6 +55,7 @@ Partial Public Class PQM
     End Sub
 
     Private Sub PrinterMonitorComponent1_JobWritten(sender As Object, e As PrinterQueueWatch.PrintJobEventArgs) Handles PrinterMonitorComponent1.JobWritten
+        If InvokeRequired Then Invoke(New MethodInvoker(Sub() PrinterMonitorComponent1_JobWritten(sender, e))) : Return
         Trace.TraceInformation("Job Written " & e.PrintJob.JobId & " called " & e.PrintJob.Document & " on " & e.PrintJob.PrinterName)
         Control.CheckForIllegalCrossThreadCalls = False
 
@@ -60,6 +65,7 @@ Partial Public Class PQM
     End Sub
 
     Private Sub PrinterMonitorComponent1_PrinterInformationChanged(sender As Object, e As PrinterQueueWatch.PrinterEventArgs) Handles PrinterMonitorComponent1.PrinterInformationChanged
+        If InvokeRequired Then Invoke(New MethodInvoker(Sub() PrinterMonitorComponent1_PrinterInformationChanged(sender, e))) : Return
         Trace.TraceInformation("Printer information changed " & e.PrinterInformation.PrinterName & " - " & e.PrinterChangeFlags.ToString())
         Control.CheckForIllegalCrossThreadCalls = False
         UpdatePrinter(e.PrinterInformation.PrinterName)
@@ -105,31 +111,31 @@ Partial Public Class PQM
             StatusStrip.Items(0).Text = cmbQueues.Text & " on " & cmbServer.Text
             StatusStrip.Items(2).Text = "Jobs: " & myPrintQueue.NumberOfJobs
 
-            ' QueueStatus is a flags value. A combined state such as Printing with Paused matches
-            ' none of these cases and shows as a blank grey label.
-            Select Case myPrintQueue.QueueStatus
-                Case PrintQueueStatus.None
+            ' QueueStatus is a flags value, so the first of these flags that is set names a combined
+            ' state such as Printing with Processing.
+            Select Case True
+                Case myPrintQueue.QueueStatus = PrintQueueStatus.None
                     StatusStrip.Items(1).Text = "Ready"
                     StatusStrip.Items(1).BackColor = Color.LightGreen
-                Case PrintQueueStatus.Printing
+                Case myPrintQueue.QueueStatus.HasFlag(PrintQueueStatus.Printing)
                     StatusStrip.Items(1).Text = "Printing"
                     StatusStrip.Items(1).BackColor = Color.Red
-                Case PrintQueueStatus.Paused
+                Case myPrintQueue.QueueStatus.HasFlag(PrintQueueStatus.Paused)
                     StatusStrip.Items(1).Text = "Paused"
                     StatusStrip.Items(1).BackColor = Color.Orange
-                Case PrintQueueStatus.Busy
+                Case myPrintQueue.QueueStatus.HasFlag(PrintQueueStatus.Busy)
                     StatusStrip.Items(1).Text = "Busy"
                     StatusStrip.Items(1).BackColor = Color.Red
-                Case PrintQueueStatus.WarmingUp
+                Case myPrintQueue.QueueStatus.HasFlag(PrintQueueStatus.WarmingUp)
                     StatusStrip.Items(1).Text = "Warming Up"
                     StatusStrip.Items(1).BackColor = Color.Orange
-                Case PrintQueueStatus.Error
+                Case myPrintQueue.QueueStatus.HasFlag(PrintQueueStatus.Error)
                     StatusStrip.Items(1).Text = "Error"
                     StatusStrip.Items(1).BackColor = Color.Red
-                Case PrintQueueStatus.PaperOut
+                Case myPrintQueue.QueueStatus.HasFlag(PrintQueueStatus.PaperOut)
                     StatusStrip.Items(1).Text = "Paper Out"
                     StatusStrip.Items(1).BackColor = Color.Red
-                Case PrintQueueStatus.UserIntervention
+                Case myPrintQueue.QueueStatus.HasFlag(PrintQueueStatus.UserIntervention)
                     StatusStrip.Items(1).Text = "User Required"
                     StatusStrip.Items(1).BackColor = Color.Yellow
                 Case Else
@@ -147,13 +153,13 @@ Partial Public Class PQM
             ' Runs only with auto queue on, and only when the server counts more jobs than the
             ' grid shows. And evaluates both sides.
             If myPrintQueue.NumberOfJobs > grdPrinterQueue.Items.Count And chkAutoQueue.Checked = True Then
-                ' Every job in the queue goes through AddJob with one copy, no duplex, no colour
-                ' and a blank computer. Rows already listed are passed to UpdateJob with these
-                ' same values.
+                ' Every job not yet listed goes through AddJob with one copy, no duplex, no colour
+                ' and a blank computer. Rows already listed keep their values.
                 For Each myPrintJobInfoCollection In myPrintQueue.GetPrintJobInfoCollection()
-                    AddJob(myPrintJobInfoCollection.JobIdentifier, 1)
+                    If Not JobExists(CStr(myPrintJobInfoCollection.JobIdentifier)) Then AddJob(myPrintJobInfoCollection.JobIdentifier, 1)
                 Next
             End If
+            myPrintQueue.Dispose() : myPrintServer.Dispose()
 
         Catch ex As Exception
             MsgBox("Update Printer: " & ex.Message, MsgBoxStyle.Critical, Me.Text)
@@ -180,6 +186,7 @@ Partial Public Class PQM
                 printSystem.Pause()
 
             End If
+            printSystem.Dispose() : myPrintServer.Dispose()
         Catch ex As Exception
             MsgBox("Pause Printer: " & ex.Message, MsgBoxStyle.Critical, Me.Text)
         End Try
@@ -201,6 +208,7 @@ Partial Public Class PQM
             If printSystem.IsPaused = True Then
                 printSystem.Resume()
             End If
+            printSystem.Dispose() : myPrintServer.Dispose()
         Catch ex As Exception
             MsgBox("Resume Printer: " & ex.Message, MsgBoxStyle.Critical, Me.Text)
         End Try
@@ -313,6 +321,7 @@ Partial Public Class PQM
 
                 End If
             Next
+            printSystem.Dispose() : myPrintServer.Dispose()
         Catch ex As Exception
             MsgBox("Add Job To Queue: " & ex.Message & ControlChars.Cr & "You may require permission to manage this printer.", MsgBoxStyle.Critical, Me.Text)
         End Try
@@ -366,6 +375,7 @@ Partial Public Class PQM
                             ' grdMyQueue already matches. This skips the copy, the log call and
                             ' any remaining jobs in the loop.
                             If itmY.SubItems(3).Text = stringStatus And MyJob.Text = jobID Then
+                                printSystem.Dispose() : myPrintServer.Dispose()
                                 Return False
                             End If
 
@@ -386,12 +396,14 @@ Partial Public Class PQM
                         End If
                     End If
                     itmX = Nothing
+                    ' Only the job updated is logged, once.
+                    Try
+                        Database.UpdateJobLog(grdPrinterQueue.FindItemWithText(jobID, False, 0, False), "Update", cmbServer.Text, cmbQueues.Text)
+                    Catch
+                    End Try
                 End If
-                Try
-                    Database.UpdateJobLog(grdPrinterQueue.FindItemWithText(jobID, False, 0, False), "Update", cmbServer.Text, cmbQueues.Text)
-                Catch
-                End Try
             Next
+            printSystem.Dispose() : myPrintServer.Dispose()
         Catch ex As Exception
         End Try
 
@@ -431,6 +443,7 @@ Partial Public Class PQM
                 If printSystem.IsPaused = False Then
                     printSystem.Pause()
                 End If
+                printSystem.Dispose() : myPrintServer.Dispose()
             End If
         Catch ex As Exception
             MyJob.Text = ""

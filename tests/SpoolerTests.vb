@@ -210,11 +210,22 @@ Public Class SpoolerTests
                         Assert.Equal(jobs(4), Ids(Main.grdPrinterQueue))
                         Choose(jobs(4))
                         Main.PrintJobToolStripMenuItem.PerformClick()
+                    End Sub)
+        ' With the job released, unticking AutoQueue or Monitor and answering No leaves all as it
+        ' was, and the job still prints.
+        WaitFor(Function() Main.MyJob.Text = jobs(4))
+        UiHost.OnUi(Sub()
                         UiHost.Answer(DialogResult.No)
                         Main.chkAutoQueue.Checked = False
                         Assert.StartsWith("Your My Queue contains pending actions.", UiHost.Seen.Last())
                         Assert.True(Main.chkAutoQueue.Checked)
+                        UiHost.Answer(DialogResult.No)
+                        Main.chkMonitor.Checked = False
+                        Assert.True(Main.chkMonitor.Checked)
+                        Assert.True(Main.chkAutoQueue.Enabled)
+                        Assert.Equal(jobs(4), Ids(Main.grdPrinterQueue))
                     End Sub)
+        WaitFor(Function() Main.grdPrinterQueue.Items.Count = 0)
     End Sub
 
     <Fact>
@@ -251,7 +262,19 @@ Public Class SpoolerTests
                         Main.PrintJobToolStripMenuItem.PerformClick()
                     End Sub)
         WaitFor(Function() Row(Main.grdPrinterQueue, first).SubItems(2).Text = "Printing")
+        ' The printer stops mid-print, and the job that arrives is then kept as printed: the
+        ' released job is still the one in hand.
+        UiHost.OnUi(Sub() Main.PausePrinter())
         Dim second = UiHost.Spool("submit", Server, "Laser", "second.doc")
+        WaitFor(Function() Row(Main.grdPrinterQueue, second)?.SubItems(2).Text = "Paused")
+        UiHost.OnUi(Sub()
+                        Dim job = Path.Combine(Environment.GetEnvironmentVariable("PQM_SPOOL"), Server, "Laser", second & ".job")
+                        File.WriteAllText(job, File.ReadAllText(job).Replace("status=Paused", "status=Paused, Printed"))
+                        Main.AutoQueueCheck = 4
+                        Tick("AutoQueueTimer_Tick")
+                        Assert.Equal(first, Main.MyJob.Text)
+                        Main.ResumePrinter()
+                    End Sub)
         WaitFor(Function() Ids(Main.grdPrinterQueue) = second)
     End Sub
 

@@ -84,6 +84,16 @@ Public Class StartTests
                         Assert.Equal("SERVER7", My.Settings.Server)
                         Assert.Equal("Timed", My.Settings.Cleanup)
                         Assert.Contains("Restored from " & backup, UiHost.Seen)
+                        ' Cancel in either dialog backs up and restores nothing.
+                        Main.cmbServer.Text = "SERVER6"
+                        UiHost.Answer(DialogResult.Cancel)
+                        Main.BackupSettings()
+                        My.Settings.Server = "SERVER5"
+                        My.Settings.Save()
+                        UiHost.Answer(DialogResult.Cancel)
+                        Main.RestoreSettings()
+                        Assert.Equal("SERVER5", My.Settings.Server)
+                        Assert.DoesNotContain("Backed up to: user.config", UiHost.Seen)
                     End Sub)
     End Sub
 End Class

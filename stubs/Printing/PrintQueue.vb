@@ -6,6 +6,7 @@ Imports System.IO
 Namespace Global.System.Printing
 
     Public Class PrintQueue
+        Implements IDisposable
         Private ReadOnly folder As String
         Public ReadOnly Property Name As String
         Public ReadOnly Property ShareName As String
@@ -31,6 +32,10 @@ Namespace Global.System.Printing
 
         Public Sub New(server As PrintServer, name As String, level As Integer, access As PrintSystemDesiredAccess)
             Me.New(server, name)
+        End Sub
+
+        ' The queue's files are read afresh each time, so there is no handle to let go of.
+        Public Sub Dispose() Implements IDisposable.Dispose
         End Sub
 
         Public ReadOnly Property IsPaused As Boolean

@@ -9,6 +9,7 @@ Imports System.IO
 Namespace Global.System.Printing
 
     Public Class PrintServer
+        Implements IDisposable
         Friend ReadOnly Folder As String
 
         ' An unknown server throws, as the spooler does.
@@ -17,6 +18,10 @@ Namespace Global.System.Printing
             If String.IsNullOrEmpty(root) Then root = IO.Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.UserProfile), ".pqm-spool")
             Folder = Child(root, path.TrimStart("\"c))
             If Folder Is Nothing Then Throw New InvalidOperationException("The print server " & path & " cannot be found.")
+        End Sub
+
+        ' The spool is read afresh each time, so there is no handle to let go of.
+        Public Sub Dispose() Implements IDisposable.Dispose
         End Sub
 
         Public Function GetPrintQueues() As PrintQueueCollection
