@@ -1,4 +1,4 @@
-''' <summary>J16 database settings, and job logging off.</summary>
+''' <summary>Database settings, and job logging off.</summary>
 Public Class DBsettingsTests
 
     ' The path a database routine's message names on its second line.

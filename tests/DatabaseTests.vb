@@ -1,7 +1,7 @@
 Imports System.Reflection
 
-''' <summary>Start-up's database, J3 servers from the log, J12 payments, J13 job log, J14 reports,
-''' J15 favourites, and the database rules; all behind the licence check.</summary>
+''' <summary>Start-up's database, servers from the log, payments, the job log, reports, favourites,
+''' and the database rules; all behind the licence check.</summary>
 Public Class DatabaseTests
 
     ''' <summary>A row of the job grid: id, name, status, user, computer, submitted, pages, copies,
@@ -36,7 +36,7 @@ Public Class DatabaseTests
     End Sub
 
     <Fact>
-    Public Sub J13JobLogAddsOneRowAndFollowsTheJob()
+    Public Sub JobLogAddsOneRowAndFollowsTheJob()
         UiHost.Licensed()
         UiHost.OnUi(Sub()
                         Dim j = Job(21, 5, 1, True, False)
@@ -68,7 +68,7 @@ Public Class DatabaseTests
     End Sub
 
     <Fact>
-    Public Sub J3ServerListOffersTheServersOfTheLog()
+    Public Sub ServerListOffersTheServersOfTheLog()
         UiHost.NewSpool()
         UiHost.Spool("add-queue", Environment.MachineName, "Laser1", "share=Laser1")
         UiHost.Licensed()
@@ -82,7 +82,7 @@ Public Class DatabaseTests
     End Sub
 
     <Fact>
-    Public Sub J12PaymentCountsCostsRecordsAndQueuesTheJobs()
+    Public Sub PaymentCountsCostsRecordsAndQueuesTheJobs()
         UiHost.OnUi(Sub() Main.Show())
         UiHost.Licensed()
         UiHost.OnUi(Sub()
@@ -146,7 +146,7 @@ Public Class DatabaseTests
     End Sub
 
     <Fact>
-    Public Sub J14ReportsListRunAddUpdateDeleteAndExport()
+    Public Sub ReportsListRunAddUpdateDeleteAndExport()
         UiHost.Licensed()
         Dim csv = Path.Combine(UiHost.NewFolder(), "r.csv")
         Dim htm = Path.Combine(UiHost.NewFolder(), "r.htm")
@@ -196,7 +196,7 @@ Public Class DatabaseTests
     End Sub
 
     <Fact>
-    Public Sub J15FavoritesAddListRenameDeleteAndOpen()
+    Public Sub FavoritesAddListRenameDeleteAndOpen()
         UiHost.OnUi(Sub() Main.Show())
         UiHost.Licensed()
         UiHost.OnUi(Sub()

@@ -1,4 +1,4 @@
-''' <summary>J2 find servers, against the directory stand-in that stubs/ldap/start runs.</summary>
+''' <summary>Find Servers, against the directory stand-in that stubs/ldap/start runs.</summary>
 Public Class FindServersTests
 
     Private Shared Sub Publish(ByVal server As String, ByVal share As String)

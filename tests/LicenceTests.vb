@@ -1,5 +1,5 @@
 ''' <summary>
-''' J17 and the licence rules. No key signed by the vendor exists, so only refusals are shown; keys
+''' The licence dialog and the licence rules. No key signed by the vendor exists, so only refusals are shown; keys
 ''' here are signed by the tests' own key pair.
 ''' </summary>
 Public Class LicenceTests

@@ -1,8 +1,8 @@
 Imports System.Printing
 Imports System.Reflection
 
-''' <summary>J3 find printers, J4 monitor, J5 pause/resume printer, J6 job actions, J7 AutoQueue,
-''' J11 cleanup, on a spool each test makes; then the rules behind them.</summary>
+''' <summary>Find printers, monitoring, pausing and resuming the printer, job actions, AutoQueue and
+''' cleanup, on a spool each test makes; then the rules behind them.</summary>
 Public Class SpoolerTests
     Implements IDisposable
 
@@ -106,7 +106,7 @@ Public Class SpoolerTests
         UiHost.OnUi(Sub()
                         Assert.Equal("\\PRINTSRV\LaserShare", Main.txtShare.Text)
                         Assert.Equal({"Room 1", "Front", "PS", "LPT1:", "20"}, {Main.txtLocation.Text, Main.txtComment.Text, Main.txtDriver.Text, Main.txtPort.Text, Main.txtPages.Text})
-                        Assert.Equal("Ready", Main.StatusStrip.Items(1).Text)
+                        Assert.Equal("Ready", Main.ActiveStatus.Text)
                     End Sub)
         Dim id = UiHost.Spool("submit", Server, "Laser", "report.pdf", "user=ann")
         WaitFor(Function() Row(Main.grdPrinterQueue, id)?.SubItems(1).Text = "report.pdf")
@@ -137,10 +137,10 @@ Public Class SpoolerTests
                         Main.btnPausePrinter.PerformClick()
                     End Sub)
         Assert.True(Paused())
-        WaitFor(Function() Main.StatusStrip.Items(1).Text = "Paused")
+        WaitFor(Function() Main.ActiveStatus.Text = "Paused")
         UiHost.OnUi(Sub() Main.ResumePrinterToolStripMenuItem.PerformClick())
         Assert.False(Paused())
-        WaitFor(Function() Main.StatusStrip.Items(1).Text = "Ready")
+        WaitFor(Function() Main.ActiveStatus.Text = "Ready")
     End Sub
 
     <Fact>
@@ -203,7 +203,7 @@ Public Class SpoolerTests
                         Main.grdMyQueue.Items(3).Selected = True
                         Main.RemoveJobToolStripMenuItem.PerformClick()
                     End Sub)
-        WaitFor(Function() Main.StatusStrip.Items(3).Text = "Queued: 3")
+        WaitFor(Function() Main.QueuedJobs.Text = "Queued: 3")
         WaitFor(Function() Ids(Main.grdMyQueue) = String.Join(" ", jobs(2), jobs(3), jobs(1)) AndAlso Row(Main.grdPrinterQueue, jobs(0)) Is Nothing)
         WaitFor(Function() Main.grdMyQueue.Items.Count = 0)
         UiHost.OnUi(Sub()

@@ -1,6 +1,6 @@
 Imports System.Reflection
 
-''' <summary>J1 start, J8 sort, J18 settings backup and restore, J20 what closing saves.</summary>
+''' <summary>Start, sorting, settings backup and restore, and what closing saves.</summary>
 Public Class StartTests
 
     Private Shared Sub Raise(ByVal target As Control, ByVal method As String, ByVal args As EventArgs)
