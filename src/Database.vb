@@ -41,7 +41,6 @@ Module Database
         If PQM.DatabaseToolStripMenuItem.Enabled = False Then Exit Sub
         'we use the default PQM.accdb database as the archived name as well as the constructing point for the new PQM.accdb database
         Try
-            Dim MyEnter As String = Environment.NewLine
             ' An existing file is kept and only version-checked. The embedded template is written
             ' only when no database is present.
             If System.IO.File.Exists(folderpath & "\PQM.accdb") = False Then
@@ -73,13 +72,13 @@ Module Database
             ' before the copy and delete.
             CloseDB()
             Dim MyEnter As String = Environment.NewLine
-            Dim archivetold As String = ""
+            Dim archiveto As String = ""
             If System.IO.File.Exists(folderpath & "\PQM.accdb") = True Then
                 ' The date parts are not zero-padded, so 7 March at 09:05:02 gives
                 ' archive_PQM_2024-3-7_9-5-2. Two archives in the same second would collide, and
                 ' File.Copy throws because the target exists.
-                archivetold = folderpath & "\archive_PQM_" & Year(Now()) & "-" & Month(Now()) & "-" & DatePart("d", Now()) & "_" & Hour(Now()) & "-" & Minute(Now()) & "-" & Second(Now()) & ".accdb"
-                System.IO.File.Copy(folderpath & "\PQM.accdb", archivetold)
+                archiveto = folderpath & "\archive_PQM_" & Year(Now()) & "-" & Month(Now()) & "-" & DatePart("d", Now()) & "_" & Hour(Now()) & "-" & Minute(Now()) & "-" & Second(Now()) & ".accdb"
+                System.IO.File.Copy(folderpath & "\PQM.accdb", archiveto)
                 System.IO.File.Delete(folderpath & "\PQM.accdb")
             End If
             'do it...
@@ -89,21 +88,21 @@ Module Database
             'move the favorites and reports from the extracted database to the new database
             Dim ReportArchiveResult As String = "Report migration failed."
             Dim FavoriteArchiveResult As String = "Favourites migration failed."
-            ' archivetold is passed by reference. If no database existed it is still empty, so
+            ' archiveto is passed by reference. If no database existed it is still empty, so
             ' MigrateTable asks the user for a source file and writes the choice back here for the
             ' message.
-            Dim rtrv As Boolean = MigrateTable(archivetold, folderpath & "\PQM.accdb", _
+            Dim migrated As Boolean = MigrateTable(archiveto, folderpath & "\PQM.accdb", _
                                                "SELECT [Code],[Title],[Description],[SQL] FROM PQM_Reports WHERE [Code] = ''", _
                                                "PQM_Reports")
-            If rtrv = True Then ReportArchiveResult = "Custom reports migrated successfully!"
+            If migrated = True Then ReportArchiveResult = "Custom reports migrated successfully!"
             ' The column names of this SELECT become the INSERT column list, so each one must
             ' exist in the destination table.
-            rtrv = MigrateTable(archivetold, folderpath & "\PQM.accdb", _
+            migrated = MigrateTable(archiveto, folderpath & "\PQM.accdb", _
                                 "SELECT [Description], [Server], [Queue], [Monitor], [AutoQueue], [Cleanup], [CleanupMode], [CleanupTime], [CleanupOld], [CleanupOldTime], [CleanupLarge], [CleanupLargeSize], [Payments], [PaymentsCostColor], [PaymentsCostBW], [Reports] FROM PQM_Favorites", _
                                 "PQM_Favorites")
-            If rtrv = True Then FavoriteArchiveResult = "Favorites migrated successfully!"
+            If migrated = True Then FavoriteArchiveResult = "Favorites migrated successfully!"
 
-            MsgBox("Your existing database has been archived as:" & MyEnter & archivetold & MyEnter & ReportArchiveResult & MyEnter & FavoriteArchiveResult, CType(vbInformation + vbOKOnly, MsgBoxStyle), PQM.Text)
+            MsgBox("Your existing database has been archived as:" & MyEnter & archiveto & MyEnter & ReportArchiveResult & MyEnter & FavoriteArchiveResult, CType(vbInformation + vbOKOnly, MsgBoxStyle), PQM.Text)
 
         Catch ex As Exception
             MsgBox("Archive Database Error: " & ex.Message, CType(vbCritical + vbOKOnly, MsgBoxStyle), PQM.Text)
@@ -342,7 +341,6 @@ Module Database
         Try
             Dim qry As String
             Dim mydataadapter As OleDbDataAdapter
-            Dim myupdatecmds As String = ""
             'the following query make sure that there is a matching record
             'query types are "Add" (new), "Update" (updating existing), "Deleted" (existing now deleted),
             '                "Removed" (existing ..now gone)
@@ -506,7 +504,6 @@ Module Database
             Dim mydataadapter As OleDbDataAdapter
             mydataadapter = New OleDbDataAdapter(qry, DBcon)
             mydataadapter.Fill(myds, "PQM_Servers")
-            Dim mycmdbuilder As New OleDbCommandBuilder(mydataadapter)
             Dim serv As String
             ' The typed text is saved because clearing the items can clear it, and it is put back
             ' afterwards.
@@ -529,7 +526,6 @@ Module Database
             Dim mydataadapter As OleDbDataAdapter
             mydataadapter = New OleDbDataAdapter(qry, DBcon)
             mydataadapter.Fill(myds, "PQM_ReportsList")
-            Dim mycmdbuilder As New OleDbCommandBuilder(mydataadapter)
             Dim serv As String
             serv = mycombo.Text
             mycombo.Items.Clear()
@@ -561,7 +557,6 @@ Module Database
             ' CInt throws on an ID that is not numeric, and the message box reports it.
             mydataadapter.SelectCommand.Parameters.AddWithValue("@ID", CInt(rid))
             mydataadapter.Fill(myds, "PQM_ReportsGet")
-            Dim mycmdbuilder As New OleDbCommandBuilder(mydataadapter)
             ' If no row matches, the text boxes keep their previous contents and the function
             ' still returns True.
             For i = 0 To myds.Tables("PQM_ReportsGet").Rows.Count - 1
@@ -588,11 +583,9 @@ Module Database
 
             If DBActive = False Then OpenDB()
             Dim myds As New DataSet
-            Dim qry As String = SQLquery
             Dim mydataadapter As OleDbDataAdapter
-            mydataadapter = New OleDbDataAdapter(qry, DBcon)
+            mydataadapter = New OleDbDataAdapter(SQLquery, DBcon)
             mydataadapter.Fill(myds, "PQM_Report")
-            Dim mycmdbuilder As New OleDbCommandBuilder(mydataadapter)
             Dim rw As Integer = 0
             Dim rwCol As Integer = 0
             Dim myliitem As ListViewItem
@@ -838,18 +831,15 @@ Module Database
         ' Any error from here on jumps to NotUD, and the function then returns Nothing rather than
         ' True.
         On Error GoTo NotUD
-        Dim notreIUD As Boolean = False
+        Dim DBUpdated As Boolean = False
 
         OpenDB()
         Dim qry As String
         Dim mydataadapter As OleDbDataAdapter
-        Dim myupdatecmds As String = ""
         Dim myds As New DataSet
-        Dim DBTable As New DataTable("PQM_Settings")
         qry = "select * from PQM_Settings WHERE Sys=True and Setting='DBVersion'"
         mydataadapter = New OleDbDataAdapter(qry, DBcon)
         mydataadapter.Fill(myds, "PQM_Settings")
-        Dim mycmdbuilder As New OleDbCommandBuilder(mydataadapter)
 
         ' The template's settings table holds a system row DBVersion; only version 4 is accepted.
         ' If the row is missing, Rows(0) throws and control goes to NotUD.
@@ -857,7 +847,7 @@ Module Database
             MsgBox("Please Manually Archive or Delete Database.", CType(vbInformation + vbOKOnly, MsgBoxStyle), PQM.Text)
         End If
 
-        If notreIUD = True Then MsgBox("Database Updated", CType(vbInformation + vbOKOnly, MsgBoxStyle), PQM.Text)
+        If DBUpdated = True Then MsgBox("Database Updated", CType(vbInformation + vbOKOnly, MsgBoxStyle), PQM.Text)
         Return (True)
 
 NotUD:
