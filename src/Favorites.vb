@@ -7,8 +7,8 @@ Public Class Favorites
         End If
         ' Here the user is only warned. Open_Favourite is what actually refuses to switch while
         ' jobs are queued.
-        If pqm.grdMyQueue.Items.Count > 0 Then
-            MsgBox("Jobs are still queued for processing." & Chr(13) & "These must be completed or cancelled before changing queues", MsgBoxStyle.Exclamation, pqm.Text)
+        If PQM.grdMyQueue.Items.Count > 0 Then
+            MsgBox("Jobs are still queued for processing." & Chr(13) & "These must be completed or cancelled before changing queues", MsgBoxStyle.Exclamation, PQM.Text)
         End If
         Refresh_Favourites()
     End Sub
@@ -16,7 +16,7 @@ Public Class Favorites
     Private Sub btnAddFavorite_Click(sender As System.Object, e As System.EventArgs) Handles btnAddFavorite.Click
         ' The main form writes its current setup first. Reload then makes My.Settings hold those
         ' saved values before they are copied into the new row.
-        pqm.SaveSettings("All")
+        PQM.SaveSettings("All")
         My.Settings.Reload()
         Try
             Dim DBCommandString As String
@@ -24,7 +24,7 @@ Public Class Favorites
             Dim value As String
             'Open the database 
             OpenDB()
-            value = InputBox("Enter a name for your favorite:", pqm.Text, My.Settings.Queue & " on " & My.Settings.Server)
+            value = InputBox("Enter a name for your favorite:", PQM.Text, My.Settings.Queue & " on " & My.Settings.Server)
             ' InputBox returns an empty string on Cancel as well as on a blank entry, so both add
             ' nothing.
             If value = "" Then
@@ -61,7 +61,7 @@ Public Class Favorites
             DBCommand.ExecuteNonQuery()
             Refresh_Favourites()
         Catch Except As Exception
-            MsgBox("Add Favorite: " & Except.Message, MsgBoxStyle.Critical, pqm.Text)
+            MsgBox("Add Favorite: " & Except.Message, MsgBoxStyle.Critical, PQM.Text)
         End Try
 
 
@@ -112,7 +112,7 @@ Public Class Favorites
             ' jobs are waiting.
             Favorites_Load(Me, EventArgs.Empty)
         Catch Except As Exception
-            MsgBox("Delete Favorite: " & Except.Message, MsgBoxStyle.Critical, pqm.Text)
+            MsgBox("Delete Favorite: " & Except.Message, MsgBoxStyle.Critical, PQM.Text)
         End Try
     End Sub
 
@@ -125,7 +125,7 @@ Public Class Favorites
             Dim value As String
             'Open the database 
             OpenDB()
-            value = InputBox("Enter a name for your favorite:", pqm.Text, lstFavorites.SelectedItems(0).Text)
+            value = InputBox("Enter a name for your favorite:", PQM.Text, lstFavorites.SelectedItems(0).Text)
             ' An empty result, from Cancel or a blank entry, leaves the old name in place.
             If value = "" Then
                 Exit Sub
@@ -137,7 +137,7 @@ Public Class Favorites
             DBCommand.ExecuteNonQuery()
             Favorites_Load(Me, EventArgs.Empty)
         Catch Except As Exception
-            MsgBox("Rename Favorite: " & Except.Message, MsgBoxStyle.Critical, pqm.Text)
+            MsgBox("Rename Favorite: " & Except.Message, MsgBoxStyle.Critical, PQM.Text)
         End Try
 
     End Sub
@@ -165,13 +165,13 @@ Public Class Favorites
     Public Function Open_Favourite()
         If lstFavorites.SelectedItems.Count = 0 Then Return False
         Dim MsgCrlf As String = Environment.NewLine
-        If pqm.grdMyQueue.Items.Count > 0 Then
-            MsgBox("Jobs are still queued for processing." & MsgCrlf & "These must be completed or cancelled before changing queues", MsgBoxStyle.Exclamation, pqm.Text)
+        If PQM.grdMyQueue.Items.Count > 0 Then
+            MsgBox("Jobs are still queued for processing." & MsgCrlf & "These must be completed or cancelled before changing queues", MsgBoxStyle.Exclamation, PQM.Text)
             Return False
         End If
-        ' Monitoring is switched off before the settings are replaced. pqm.PRO() runs only after
+        ' Monitoring is switched off before the settings are replaced. PQM.PRO() runs only after
         ' the new values are stored.
-        pqm.chkMonitor.Checked = False
+        PQM.chkMonitor.Checked = False
 
         ' Sub-item indexes follow the column order of the query in Refresh_Favourites, not the
         ' INSERT order. That is why PaymentsRoundCash is 15, PaymentsRequireCust is 16 and Reports
@@ -198,11 +198,11 @@ Public Class Favorites
             My.Settings.Reports = .SubItems(17).Text
         End With
 
-        ' The values are saved and reloaded before pqm.PRO() so that it reads what was just
+        ' The values are saved and reloaded before PQM.PRO() so that it reads what was just
         ' persisted.
         My.Settings.Save()
         My.Settings.Reload()
-        pqm.PRO()
+        PQM.PRO()
         Close()
         Return True
     End Function

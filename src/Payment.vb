@@ -171,7 +171,7 @@ Public Class Payment
             OpenDB()
             Dim sSQL As String
             Dim sqlWhere As String
-            Dim sqlAuth As String
+            Dim sqlSet As String
             Dim sqlPayment As String
 
             Dim Customer As String = "General Transaction"
@@ -184,7 +184,7 @@ Public Class Payment
             Dim payTime As DateTime = Now
             ' The ID is the first three letters of the user name followed by yyyyMMddHHmmss. It is
             ' distinct only per name prefix per second.
-            Dim payID As String = Strings.Left(Environment.UserName, 3) & CType(DatePart(DateInterval.Year, payTime), String) & DatePart(DateInterval.Month, payTime).ToString("D2") & DatePart(DateInterval.Day, payTime).ToString("D2") & DatePart(DateInterval.Hour, payTime).ToString("D2") & DatePart(DateInterval.Minute, payTime).ToString("D2") & DatePart(DateInterval.Second, payTime).ToString("D2")
+            Dim payID As String = Strings.Left(Environment.UserName, 3) & DatePart(DateInterval.Year, payTime) & DatePart(DateInterval.Month, payTime).ToString("D2") & DatePart(DateInterval.Day, payTime).ToString("D2") & DatePart(DateInterval.Hour, payTime).ToString("D2") & DatePart(DateInterval.Minute, payTime).ToString("D2") & DatePart(DateInterval.Second, payTime).ToString("D2")
 
             sqlPayment = "INSERT INTO PQM_Payments (Customer,PQMUser,PQMComputer,Cost,Paid,PaymentType,PaymentID)"
             sqlPayment &= " VALUES ("
@@ -222,12 +222,12 @@ Public Class Payment
                 sqlWhere = " WHERE JobID=? and TimeSubmitted=#" & Convert.ToDateTime(selectedJob.SubItems(4).Text).ToString("M/d/yyyy HH:mm:ss", Globalization.CultureInfo.InvariantCulture) & "# and Server=? and Queue=?"
 
                 'SET
-                sqlAuth = ""
-                sqlAuth &= " Payment=?"
-                sqlAuth &= ", Cost=?"
-                sqlAuth &= ", Updated=#" & Now.ToString("M/d/yyyy HH:mm:ss", Globalization.CultureInfo.InvariantCulture) & "#"
+                sqlSet = ""
+                sqlSet &= " Payment=?"
+                sqlSet &= ", Cost=?"
+                sqlSet &= ", Updated=#" & Now.ToString("M/d/yyyy HH:mm:ss", Globalization.CultureInfo.InvariantCulture) & "#"
 
-                sqlPayment = sSQL & sqlAuth & sqlWhere
+                sqlPayment = sSQL & sqlSet & sqlWhere
 
                 '############# Execute SQL statement #############
                 Dim exec2 As New OleDb.OleDbCommand(sqlPayment, DBcon)
@@ -235,7 +235,7 @@ Public Class Payment
                 ' The SET parameters (Payment, Cost) come before the WHERE ones (JobID, Server,
                 ' Queue), matching their order in the SQL text.
                 exec2.Parameters.AddWithValue("?", payID)
-                exec2.Parameters.AddWithValue("?", CStr(selectedJob.SubItems(10).Text))
+                exec2.Parameters.AddWithValue("?", selectedJob.SubItems(10).Text)
                 exec2.Parameters.AddWithValue("?", CInt(selectedJob.Text))
                 exec2.Parameters.AddWithValue("?", txtServer.Text)
                 exec2.Parameters.AddWithValue("?", txtQueue.Text)
