@@ -33,12 +33,10 @@ Partial Public Class PQM
 
         Try
             If chkAutoQueue.Checked = True Then 'STARTING AUTOQUEUE
-                ' Status strip items are addressed by position: 3 is Queued, 5 is Cleanup, 6 is
-                ' Payments. Reordering the strip breaks these lookups.
-                StatusStrip.Items(5).Visible = True
-                StatusStrip.Items(5).Text = "Cleanup: " & cmbCleanup.Text
-                StatusStrip.Items(6).Visible = True
-                StatusStrip.Items(6).Text = "Payments: " & cmbPayments.Text
+                ToolStripStatusCleanUp.Visible = True
+                ToolStripStatusCleanUp.Text = "Cleanup: " & cmbCleanup.Text
+                ToolStripStatusPayment.Visible = True
+                ToolStripStatusPayment.Text = "Payments: " & cmbPayments.Text
 
                 ResumePrinterToolStripMenuItem.Visible = False
                 PausePrinterToolStripMenuItem.Visible = False
@@ -92,8 +90,8 @@ Partial Public Class PQM
                         grdMyQueue.Items.Clear()
                     End If
                 End If
-                StatusStrip.Items(5).Visible = False
-                StatusStrip.Items(6).Visible = False
+                ToolStripStatusCleanUp.Visible = False
+                ToolStripStatusPayment.Visible = False
 
                 ResumePrinterToolStripMenuItem.Visible = True
                 PausePrinterToolStripMenuItem.Visible = True
@@ -127,7 +125,7 @@ Partial Public Class PQM
                 myQueueCount = grdMyQueue.Items.Count - 1
             End If
 
-            StatusStrip.Items(3).Text = "Queued: " & myQueueCount
+            QueuedJobs.Text = "Queued: " & myQueueCount
 
             ' An empty MyJob means no job is released. The head row's second column picks the
             ' action, and the log entry is written before the job is resumed or deleted.
@@ -154,11 +152,11 @@ Partial Public Class PQM
                 Dim myServer As New System.Printing.PrintServer("\\" & cmbServer.Text)
                 Dim myQueue As New System.Printing.PrintQueue(myServer, cmbQueues.Text, 1, System.Printing.PrintSystemDesiredAccess.AdministratePrinter)
                 Dim CurrentJob As Boolean = False
-                Dim CurrentError As Boolean = False
+                Dim CurrentEnded As Boolean = False
                 For Each Job As System.Printing.PrintSystemJobInfo In myQueue.GetPrintJobInfoCollection
                     If Job.JobIdentifier = MyJob.Text Then CurrentJob = True
                     ' Only the released job's own printed or error state ends it.
-                    If Job.JobIdentifier = MyJob.Text And (Job.JobStatus = System.Printing.PrintJobStatus.Printed Or Job.JobStatus = System.Printing.PrintJobStatus.Printed + System.Printing.PrintJobStatus.Paused Or Job.JobStatus = System.Printing.PrintJobStatus.Error) Then CurrentError = True
+                    If Job.JobIdentifier = MyJob.Text And (Job.JobStatus = System.Printing.PrintJobStatus.Printed Or Job.JobStatus = System.Printing.PrintJobStatus.Printed + System.Printing.PrintJobStatus.Paused Or Job.JobStatus = System.Printing.PrintJobStatus.Error) Then CurrentEnded = True
                 Next
                 myQueue.Dispose() : myServer.Dispose()
                 ' A job no longer in the queue counts as finished. The printer is paused again and
@@ -167,7 +165,7 @@ Partial Public Class PQM
                     DeletedJob(MyJob.Text)
                     PausePrinter()
                     MyJob.Text = ""
-                ElseIf CurrentJob = True And CurrentError = True Then
+                ElseIf CurrentJob = True And CurrentEnded = True Then
                     grdMyQueue.FindItemWithText(MyJob.Text, False, 0, False).Remove()
                     PausePrinter()
                     MyJob.Text = ""
@@ -291,7 +289,7 @@ Partial Public Class PQM
             numCleanupLargeSize.Visible = False
         End If
         ' The label is updated even while it is hidden, so it is current when AutoQueue shows it.
-        StatusStrip.Items(5).Text = "Cleanup: " & cmbCleanup.Text
+        ToolStripStatusCleanUp.Text = "Cleanup: " & cmbCleanup.Text
     End Sub
 
     Private Sub CleanupTime_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles CleanupTime.LostFocus

@@ -20,7 +20,7 @@ Partial Public Class PQM
             ' This stops later ticks but does not leave this one, so the cleanup below still runs
             ' once more.
             If cmbCleanup.Enabled = False Then CleanupTimer.Enabled = False
-            StatusStrip.Items.Item(5).Text = "Cleanup: " & cmbCleanup.Text
+            ToolStripStatusCleanUp.Text = "Cleanup: " & cmbCleanup.Text
             Select Case cmbCleanup.Text
                 Case "Timed"
                     ' Times are cut to hours and minutes before comparing, so timed cleanup runs
@@ -238,8 +238,8 @@ Partial Public Class PQM
                 If MyItem.text <> MyJob.Text Then
                     ' This is an exact, whole-text match on the first column only. It returns
                     ' Nothing if the job is no longer in the printer queue.
-                    Dim MyInspect As ListViewItem = grdPrinterQueue.FindItemWithText(MyItem.text, False, 0, False)
-                    UpdateJobLog(MyInspect, "Cancel", cmbServer.Text, cmbQueues.Text)
+                    Dim PrinterQueueItem As ListViewItem = grdPrinterQueue.FindItemWithText(MyItem.text, False, 0, False)
+                    UpdateJobLog(PrinterQueueItem, "Cancel", cmbServer.Text, cmbQueues.Text)
                     MyItem.Remove()
                 End If
             Next

@@ -17,9 +17,8 @@ Partial Public Class PQM
 
     Public Function ResumeJob(jobID As String)
         Try
-            ' Two Chr(92) characters give the "\\" UNC prefix, so cmbServer.Text should hold a
-            ' bare server name.
-            Dim pServer As New PrintServer(Chr(92) & Chr(92) & cmbServer.Text)
+            ' With the "\\" UNC prefix, cmbServer.Text should hold a bare server name.
+            Dim pServer As New PrintServer("\\" & cmbServer.Text)
             ' Pausing, resuming or cancelling other users' jobs needs AdministratePrinter access.
             ' Without it the constructor throws and the Catch below shows the error.
             Dim pQueueOpen As PrintQueue = _
@@ -44,7 +43,7 @@ Partial Public Class PQM
     End Function
     Public Function PauseJob(jobID As String)
         Try
-            Dim pServer As New PrintServer(Chr(92) & Chr(92) & cmbServer.Text)
+            Dim pServer As New PrintServer("\\" & cmbServer.Text)
             Dim pQueueOpen As PrintQueue = _
         New PrintQueue(pServer, cmbQueues.Text, 1, _
             PrintSystemDesiredAccess.AdministratePrinter)
@@ -62,7 +61,7 @@ Partial Public Class PQM
     End Function
     Public Function DeleteJob(jobID As String)
         Try
-            Dim pServer As New PrintServer(Chr(92) & Chr(92) & cmbServer.Text)
+            Dim pServer As New PrintServer("\\" & cmbServer.Text)
             Dim pQueueOpen As PrintQueue = _
         New PrintQueue(pServer, cmbQueues.Text, 1, _
             PrintSystemDesiredAccess.AdministratePrinter)
@@ -200,7 +199,7 @@ Partial Public Class PQM
         Dim modeSettings As IntPtr = GlobalLock(devMode)
         ' The same locked buffer is passed as both input and output, so the dialog starts from the
         ' current settings and writes the user's changes back into that memory.
-        DocumentProperties(Me.Handle, IntPtr.Zero, Settings.PrinterName, modeSettings, modeSettings, 14)
+        DocumentProperties(Me.Handle, IntPtr.Zero, Settings.PrinterName, modeSettings, modeSettings, DM_IN_BUFFER Or DM_OUT_BUFFER Or DM_IN_PROMPT)
 
         ' Unlock before handing the handle to SetHdevmode, and free it only after both SetHdevmode
         ' calls below have read it.
@@ -239,9 +238,7 @@ Partial Public Class PQM
             chkPaymentRequireCustomer.Visible = False
             chkPaymentRoundCash.Visible = False
         End If
-        ' This assumes StatusStrip holds at least seven items. Fewer would throw here, and nothing
-        ' catches it.
-        StatusStrip.Items.Item(6).Text = "Payments: " & cmbPayments.Text
+        ToolStripStatusPayment.Text = "Payments: " & cmbPayments.Text
     End Sub
 
     'Form overrides dispose to clean up the component list.

@@ -74,15 +74,15 @@ Partial Public Class PQM
 #End Region
 
     ''' <summary>
-    ''' Status strip slots are fixed: 0 is the queue and server, 1 the status with its colour, 2 the
-    ''' job count. UpdatePrinter writes the same slots.
+    ''' Blanks the queue, status and job count labels that UpdatePrinter writes, and the printer
+    ''' details.
     ''' </summary>
     Function ClearPrinter()
-        StatusStrip.Items(0).Text = ""
-        StatusStrip.Items(2).Text = "Jobs: 0"
+        ActiveQueue.Text = ""
+        ActiveJobs.Text = "Jobs: 0"
 
-        StatusStrip.Items(1).Text = ""
-        StatusStrip.Items(1).BackColor = Color.LightGray
+        ActiveStatus.Text = ""
+        ActiveStatus.BackColor = Color.LightGray
 
         txtPages.Text = ""
         txtLocation.Text = ""
@@ -108,39 +108,39 @@ Partial Public Class PQM
             ' name: SERVER1 becomes \\SERVER1.
             Dim myPrintQueue As New PrintQueue(myPrintServer, cmbQueues.Text)
 
-            StatusStrip.Items(0).Text = cmbQueues.Text & " on " & cmbServer.Text
-            StatusStrip.Items(2).Text = "Jobs: " & myPrintQueue.NumberOfJobs
+            ActiveQueue.Text = cmbQueues.Text & " on " & cmbServer.Text
+            ActiveJobs.Text = "Jobs: " & myPrintQueue.NumberOfJobs
 
             ' QueueStatus is a flags value, so the first of these flags that is set names a combined
             ' state such as Printing with Processing.
             Select Case True
                 Case myPrintQueue.QueueStatus = PrintQueueStatus.None
-                    StatusStrip.Items(1).Text = "Ready"
-                    StatusStrip.Items(1).BackColor = Color.LightGreen
+                    ActiveStatus.Text = "Ready"
+                    ActiveStatus.BackColor = Color.LightGreen
                 Case myPrintQueue.QueueStatus.HasFlag(PrintQueueStatus.Printing)
-                    StatusStrip.Items(1).Text = "Printing"
-                    StatusStrip.Items(1).BackColor = Color.Red
+                    ActiveStatus.Text = "Printing"
+                    ActiveStatus.BackColor = Color.Red
                 Case myPrintQueue.QueueStatus.HasFlag(PrintQueueStatus.Paused)
-                    StatusStrip.Items(1).Text = "Paused"
-                    StatusStrip.Items(1).BackColor = Color.Orange
+                    ActiveStatus.Text = "Paused"
+                    ActiveStatus.BackColor = Color.Orange
                 Case myPrintQueue.QueueStatus.HasFlag(PrintQueueStatus.Busy)
-                    StatusStrip.Items(1).Text = "Busy"
-                    StatusStrip.Items(1).BackColor = Color.Red
+                    ActiveStatus.Text = "Busy"
+                    ActiveStatus.BackColor = Color.Red
                 Case myPrintQueue.QueueStatus.HasFlag(PrintQueueStatus.WarmingUp)
-                    StatusStrip.Items(1).Text = "Warming Up"
-                    StatusStrip.Items(1).BackColor = Color.Orange
+                    ActiveStatus.Text = "Warming Up"
+                    ActiveStatus.BackColor = Color.Orange
                 Case myPrintQueue.QueueStatus.HasFlag(PrintQueueStatus.Error)
-                    StatusStrip.Items(1).Text = "Error"
-                    StatusStrip.Items(1).BackColor = Color.Red
+                    ActiveStatus.Text = "Error"
+                    ActiveStatus.BackColor = Color.Red
                 Case myPrintQueue.QueueStatus.HasFlag(PrintQueueStatus.PaperOut)
-                    StatusStrip.Items(1).Text = "Paper Out"
-                    StatusStrip.Items(1).BackColor = Color.Red
+                    ActiveStatus.Text = "Paper Out"
+                    ActiveStatus.BackColor = Color.Red
                 Case myPrintQueue.QueueStatus.HasFlag(PrintQueueStatus.UserIntervention)
-                    StatusStrip.Items(1).Text = "User Required"
-                    StatusStrip.Items(1).BackColor = Color.Yellow
+                    ActiveStatus.Text = "User Required"
+                    ActiveStatus.BackColor = Color.Yellow
                 Case Else
-                    StatusStrip.Items(1).Text = ""
-                    StatusStrip.Items(1).BackColor = Color.LightGray
+                    ActiveStatus.Text = ""
+                    ActiveStatus.BackColor = Color.LightGray
             End Select
 
             txtPages.Text = myPrintQueue.AveragePagesPerMinute.ToString()
@@ -149,14 +149,14 @@ Partial Public Class PQM
             txtDriver.Text = myPrintQueue.QueueDriver.Name.ToString
             txtPort.Text = myPrintQueue.QueuePort.Name.ToString
 
-            Dim myPrintJobInfoCollection As PrintSystemJobInfo
+            Dim myPrintJob As PrintSystemJobInfo
             ' Runs only with auto queue on, and only when the server counts more jobs than the
             ' grid shows. And evaluates both sides.
             If myPrintQueue.NumberOfJobs > grdPrinterQueue.Items.Count And chkAutoQueue.Checked = True Then
                 ' Every job not yet listed goes through AddJob with one copy, no duplex, no colour
                 ' and a blank computer. Rows already listed keep their values.
-                For Each myPrintJobInfoCollection In myPrintQueue.GetPrintJobInfoCollection()
-                    If Not JobExists(CStr(myPrintJobInfoCollection.JobIdentifier)) Then AddJob(myPrintJobInfoCollection.JobIdentifier, 1)
+                For Each myPrintJob In myPrintQueue.GetPrintJobInfoCollection()
+                    If Not JobExists(CStr(myPrintJob.JobIdentifier)) Then AddJob(myPrintJob.JobIdentifier, 1)
                 Next
             End If
             myPrintQueue.Dispose() : myPrintServer.Dispose()
@@ -174,19 +174,19 @@ Partial Public Class PQM
             Dim myPrintServer As New PrintServer("\\" & cmbServer.Text)
             ' AdministratePrinter access is needed to pause. Without that right the constructor or
             ' Pause throws, and the message box reports it.
-            Dim printSystem As New PrintQueue(myPrintServer, cmbQueues.Text, 1, PrintSystemDesiredAccess.AdministratePrinter)
+            Dim myPrintQueue As New PrintQueue(myPrintServer, cmbQueues.Text, 1, PrintSystemDesiredAccess.AdministratePrinter)
 
             '================================================
             ' Let us pause and unpause the 
             ' printer here
             '------------------------------------------------
 
-            If printSystem.IsPaused = False Then
+            If myPrintQueue.IsPaused = False Then
                 ' Pausing only when not already paused makes a repeated call do nothing.
-                printSystem.Pause()
+                myPrintQueue.Pause()
 
             End If
-            printSystem.Dispose() : myPrintServer.Dispose()
+            myPrintQueue.Dispose() : myPrintServer.Dispose()
         Catch ex As Exception
             MsgBox("Pause Printer: " & ex.Message, MsgBoxStyle.Critical, Me.Text)
         End Try
@@ -198,17 +198,17 @@ Partial Public Class PQM
         Try
 
             Dim myPrintServer As New PrintServer("\\" & cmbServer.Text)
-            Dim printSystem As New PrintQueue(myPrintServer, cmbQueues.Text, 1, PrintSystemDesiredAccess.AdministratePrinter)
+            Dim myPrintQueue As New PrintQueue(myPrintServer, cmbQueues.Text, 1, PrintSystemDesiredAccess.AdministratePrinter)
 
             '================================================
             ' Let us pause and unpause the 
             ' printer here
             '------------------------------------------------
 
-            If printSystem.IsPaused = True Then
-                printSystem.Resume()
+            If myPrintQueue.IsPaused = True Then
+                myPrintQueue.Resume()
             End If
-            printSystem.Dispose() : myPrintServer.Dispose()
+            myPrintQueue.Dispose() : myPrintServer.Dispose()
         Catch ex As Exception
             MsgBox("Resume Printer: " & ex.Message, MsgBoxStyle.Critical, Me.Text)
         End Try
@@ -271,46 +271,46 @@ Partial Public Class PQM
             End If
 
             Dim myPrintServer As New PrintServer("\\" & cmbServer.Text)
-            Dim printSystem As New PrintQueue(myPrintServer, cmbQueues.Text, 1, PrintSystemDesiredAccess.AdministratePrinter)
-            Dim myPrintJobInfoCollection As PrintSystemJobInfo
-            For Each myPrintJobInfoCollection In printSystem.GetPrintJobInfoCollection()
+            Dim myPrintQueue As New PrintQueue(myPrintServer, cmbQueues.Text, 1, PrintSystemDesiredAccess.AdministratePrinter)
+            Dim myPrintJob As PrintSystemJobInfo
+            For Each myPrintJob In myPrintQueue.GetPrintJobInfoCollection()
                 ' Lets check if the first one is 
                 ' paused and if not, lets pause it.
                 If chkAutoQueue.Checked = True And _
-                    myPrintJobInfoCollection.JobStatus <> PrintJobStatus.Paused And _
-                    MyJob.Text <> CStr(myPrintJobInfoCollection.JobIdentifier) Then
+                    myPrintJob.JobStatus <> PrintJobStatus.Paused And _
+                    MyJob.Text <> CStr(myPrintJob.JobIdentifier) Then
                     ' The status test is an exact comparison, so a job that is Paused along with
                     ' another flag counts as not paused and is paused again.
-                    myPrintJobInfoCollection.Pause()
+                    myPrintJob.Pause()
                 End If
 
 
-                If myPrintJobInfoCollection.JobIdentifier = jobID Then
+                If myPrintJob.JobIdentifier = jobID Then
                     ' Lets create the ListViewitem
                     ' for the people queue
                     Dim itmX As New ListViewItem
                     ' This order fixes the indices that UpdateJob writes: 1 name, 2 status, 3
                     ' submitter, 4 computer, 5 submitted, 6 pages, 7 copies, 8 size, 9 priority,
                     ' 10 duplex, 11 colour. Adding or moving a column means changing both.
-                    itmX.Text = myPrintJobInfoCollection.JobIdentifier
-                    itmX.SubItems.Add("JobName").Text = myPrintJobInfoCollection.Name
-                    itmX.SubItems.Add("JobStatus").Text = GetJobStatus(myPrintJobInfoCollection.JobStatus)
-                    itmX.SubItems.Add("JobSubmitter").Text = myPrintJobInfoCollection.Submitter
+                    itmX.Text = myPrintJob.JobIdentifier
+                    itmX.SubItems.Add("JobName").Text = myPrintJob.Name
+                    itmX.SubItems.Add("JobStatus").Text = GetJobStatus(myPrintJob.JobStatus)
+                    itmX.SubItems.Add("JobSubmitter").Text = myPrintJob.Submitter
                     itmX.SubItems.Add("JobComputer").Text = MachineName
-                    itmX.SubItems.Add("JobSubmitted").Text = Convert.ToDateTime(myPrintJobInfoCollection.TimeJobSubmitted).ToLocalTime
-                    itmX.SubItems.Add("JobPages").Text = myPrintJobInfoCollection.NumberOfPages
+                    itmX.SubItems.Add("JobSubmitted").Text = Convert.ToDateTime(myPrintJob.TimeJobSubmitted).ToLocalTime
+                    itmX.SubItems.Add("JobPages").Text = myPrintJob.NumberOfPages
                     itmX.SubItems.Add("JobCopies").Text = jobCopies
                     ' Bytes are divided by 1,024,000 and rounded to two places, so 1,536,000 bytes
                     ' shows as 1.5.
-                    itmX.SubItems.Add("JobSize").Text = Math.Round(myPrintJobInfoCollection.JobSize / 1024000, 2)
-                    itmX.SubItems.Add("JobPriority").Text = myPrintJobInfoCollection.Priority
+                    itmX.SubItems.Add("JobSize").Text = Math.Round(myPrintJob.JobSize / 1024000, 2)
+                    itmX.SubItems.Add("JobPriority").Text = myPrintJob.Priority
                     itmX.SubItems.Add("JobDuplex").Text = jobDuplex
                     itmX.SubItems.Add("JobColor").Text = jobColor
                     itmX.SubItems.Add("JobComment").Text = " "
 
                     ' Checked again just before adding, and only a row actually added is logged as
                     ' Add.
-                    If Not (JobExists(myPrintJobInfoCollection.JobIdentifier)) Then
+                    If Not (JobExists(myPrintJob.JobIdentifier)) Then
                         grdPrinterQueue.Items.Add(itmX)
                         Try
                             ' A failed log write is ignored so the grid still gets the row.
@@ -321,7 +321,7 @@ Partial Public Class PQM
 
                 End If
             Next
-            printSystem.Dispose() : myPrintServer.Dispose()
+            myPrintQueue.Dispose() : myPrintServer.Dispose()
         Catch ex As Exception
             MsgBox("Add Job To Queue: " & ex.Message & ControlChars.Cr & "You may require permission to manage this printer.", MsgBoxStyle.Critical, Me.Text)
         End Try
@@ -331,39 +331,39 @@ Partial Public Class PQM
     Function UpdateJob(ByVal jobID As String, Optional ByVal jobCopies As Integer = 1, Optional ByVal jobDuplex As Boolean = False, Optional ByVal jobColor As Boolean = False, Optional ByVal MachineName As String = "")
         Try
             Dim myPrintServer As New PrintServer("\\" & cmbServer.Text)
-            Dim printSystem As New PrintQueue(myPrintServer, cmbQueues.Text, 1, PrintSystemDesiredAccess.AdministratePrinter)
-            Dim myPrintJobInfoCollection As PrintSystemJobInfo
-            For Each myPrintJobInfoCollection In printSystem.GetPrintJobInfoCollection()
+            Dim myPrintQueue As New PrintQueue(myPrintServer, cmbQueues.Text, 1, PrintSystemDesiredAccess.AdministratePrinter)
+            Dim myPrintJob As PrintSystemJobInfo
+            For Each myPrintJob In myPrintQueue.GetPrintJobInfoCollection()
                 ' Lets check if the first one is 
                 ' paused and if not, lets pause it.
                 If chkAutoQueue.Checked = True And
-                    (myPrintJobInfoCollection.JobStatus <> PrintJobStatus.Paused And
-                    myPrintJobInfoCollection.JobStatus <> PrintJobStatus.Printed And
-                    myPrintJobInfoCollection.JobStatus <> (PrintJobStatus.Paused Or PrintJobStatus.Printed)) And
-                    MyJob.Text <> CStr(myPrintJobInfoCollection.JobIdentifier) Then
-                    myPrintJobInfoCollection.Pause()
+                    (myPrintJob.JobStatus <> PrintJobStatus.Paused And
+                    myPrintJob.JobStatus <> PrintJobStatus.Printed And
+                    myPrintJob.JobStatus <> (PrintJobStatus.Paused Or PrintJobStatus.Printed)) And
+                    MyJob.Text <> CStr(myPrintJob.JobIdentifier) Then
+                    myPrintJob.Pause()
                 End If
 
                 ' FindItemWithText with isPrefixSearch False matches the first column exactly, so
                 ' job 12 never finds the row for job 123. Every lookup by ID in this class relies
                 ' on this.
-                If (myPrintJobInfoCollection.JobIdentifier = jobID) And JobExists(jobID) Then
-                    Dim itmX As Object
+                If (myPrintJob.JobIdentifier = jobID) And JobExists(jobID) Then
+                    Dim itmX As ListViewItem
                     itmX = grdPrinterQueue.FindItemWithText(jobID, False, 0, False)
-                    itmX.SubItems(1).Text = myPrintJobInfoCollection.Name
-                    Dim stringStatus As Object = GetJobStatus(myPrintJobInfoCollection.JobStatus)
+                    itmX.SubItems(1).Text = myPrintJob.Name
+                    Dim stringStatus As String = GetJobStatus(myPrintJob.JobStatus)
                     itmX.SubItems(2).Text = stringStatus
-                    itmX.SubItems(3).Text = myPrintJobInfoCollection.Submitter
+                    itmX.SubItems(3).Text = myPrintJob.Submitter
                     itmX.SubItems(4).Text = MachineName
-                    itmX.SubItems(5).Text = Convert.ToDateTime(myPrintJobInfoCollection.TimeJobSubmitted).ToLocalTime()
+                    itmX.SubItems(5).Text = Convert.ToDateTime(myPrintJob.TimeJobSubmitted).ToLocalTime()
                     ' The page count is only overwritten when positive, so a count already shown
                     ' is not replaced by zero on a later update.
-                    If (myPrintJobInfoCollection.NumberOfPages > 0) Then
-                        itmX.SubItems(6).Text = myPrintJobInfoCollection.NumberOfPages
+                    If (myPrintJob.NumberOfPages > 0) Then
+                        itmX.SubItems(6).Text = myPrintJob.NumberOfPages
                     End If
                     itmX.SubItems(7).Text = jobCopies
-                    itmX.SubItems(8).Text = Math.Round(myPrintJobInfoCollection.JobSize / 1024000, 2)
-                    itmX.SubItems(9).Text = myPrintJobInfoCollection.Priority
+                    itmX.SubItems(8).Text = Math.Round(myPrintJob.JobSize / 1024000, 2)
+                    itmX.SubItems(9).Text = myPrintJob.Priority
                     itmX.SubItems(10).Text = jobDuplex
                     itmX.SubItems(11).Text = jobColor
                     ' we should also add the visual stuff here as well
@@ -375,7 +375,7 @@ Partial Public Class PQM
                             ' grdMyQueue already matches. This skips the copy, the log call and
                             ' any remaining jobs in the loop.
                             If itmY.SubItems(3).Text = stringStatus And MyJob.Text = jobID Then
-                                printSystem.Dispose() : myPrintServer.Dispose()
+                                myPrintQueue.Dispose() : myPrintServer.Dispose()
                                 Return False
                             End If
 
@@ -403,7 +403,7 @@ Partial Public Class PQM
                     End Try
                 End If
             Next
-            printSystem.Dispose() : myPrintServer.Dispose()
+            myPrintQueue.Dispose() : myPrintServer.Dispose()
         Catch ex As Exception
         End Try
 
@@ -439,11 +439,11 @@ Partial Public Class PQM
             If chkAutoQueue.Checked = True And MyJob.Text = jobID Then
                 MyJob.Text = ""
                 Dim myPrintServer As New PrintServer("\\" & cmbServer.Text)
-                Dim printSystem As New PrintQueue(myPrintServer, cmbQueues.Text, 1, PrintSystemDesiredAccess.AdministratePrinter)
-                If printSystem.IsPaused = False Then
-                    printSystem.Pause()
+                Dim myPrintQueue As New PrintQueue(myPrintServer, cmbQueues.Text, 1, PrintSystemDesiredAccess.AdministratePrinter)
+                If myPrintQueue.IsPaused = False Then
+                    myPrintQueue.Pause()
                 End If
-                printSystem.Dispose() : myPrintServer.Dispose()
+                myPrintQueue.Dispose() : myPrintServer.Dispose()
             End If
         Catch ex As Exception
             MyJob.Text = ""

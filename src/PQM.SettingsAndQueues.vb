@@ -324,14 +324,14 @@ Partial Public Class PQM
         Try
             If cmbQueues.Text = "" Then Return False
 
-            Dim std As New PrintServer("\\" & cmbServer.Text)
-            Dim myqueue As New PrintQueue(std, cmbQueues.Text)
+            Dim ps As New PrintServer("\\" & cmbServer.Text)
+            Dim myqueue As New PrintQueue(ps, cmbQueues.Text)
 
             txtShare.Text = "\\" & cmbServer.Text & "\" & myqueue.ShareName
             ' An empty share name means the queue is not shared, so the field is left blank rather
             ' than showing "\\server\".
             If myqueue.ShareName = "" Then txtShare.Text = ""
-            myqueue.Dispose() : std.Dispose()
+            myqueue.Dispose() : ps.Dispose()
             UpdatePrinter(cmbQueues.Text)
             Return True
 
