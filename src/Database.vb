@@ -272,9 +272,9 @@ Module Database
             Dim cnt As Integer = 0
             ' The first column is written without a leading comma, so the source query must return
             ' at least one column.
-            qry = qry & "[" & SourceRows.Columns(0).ColumnName.ToString & "]"
+            qry = qry & "[" & SourceRows.Columns(0).ColumnName & "]"
             For cnt = 1 To SourceRows.Columns.Count - 1
-                qry = qry & ",[" & SourceRows.Columns(cnt).ColumnName.ToString & "]"
+                qry = qry & ",[" & SourceRows.Columns(cnt).ColumnName & "]"
             Next
             qry = qry & ") VALUES ("
 
@@ -595,7 +595,7 @@ Module Database
             'first add the columns
 
             For rwCol = 0 To myds.Tables(0).Columns.Count - 1
-                lstview.Columns.Add(myds.Tables(0).Columns(rwCol).ColumnName.ToString)
+                lstview.Columns.Add(myds.Tables(0).Columns(rwCol).ColumnName)
             Next
 
             'now add the records

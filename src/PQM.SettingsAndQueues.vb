@@ -381,9 +381,9 @@ Partial Public Class PQM
                     ' Sub-items are added in grid column order: id, name, status, submitter,
                     ' computer, submitted, pages, copies, size, priority, duplex, colour, comment.
                     ' Computer, copies, duplex, colour and comment are fixed values here.
-                    i.SubItems.Add("JobName").Text = CStr(job.Name)
+                    i.SubItems.Add("JobName").Text = job.Name
                     i.SubItems.Add("JobStatus").Text = GetJobStatus(job.JobStatus)
-                    i.SubItems.Add("JobSubmitter").Text = CStr(job.Submitter)
+                    i.SubItems.Add("JobSubmitter").Text = job.Submitter
                     i.SubItems.Add("JobComputer").Text = ""
                     i.SubItems.Add("JobSubmitted").Text = Convert.ToDateTime(job.TimeJobSubmitted).ToLocalTime
                     i.SubItems.Add("JobPages").Text = CStr(job.NumberOfPages)
