@@ -23,8 +23,8 @@ Public Class StartTests
                         Assert.False(Main.FavoritesToolStripMenuItem.Enabled)
                         Assert.False(Main.ReportsToolStripMenuItem.Enabled)
                         Assert.False(Main.DatabaseToolStripMenuItem.Enabled)
-                        Assert.False(Main.QueueTabs.TabPages(3).Enabled)
-                        Assert.False(Main.QueueTabs.TabPages(4).Enabled)
+                        Assert.False(Main.TabCleanup.Enabled)
+                        Assert.False(Main.TabPayments.Enabled)
                     End Sub)
     End Sub
 

@@ -80,8 +80,8 @@ Public Module UiHost
                      .FavoritesToolStripMenuItem.Enabled = True
                      .ReportsToolStripMenuItem.Enabled = True
                      .AddCommentToolStripMenuItem.Enabled = True
-                     .QueueTabs.TabPages(3).Enabled = True
-                     .QueueTabs.TabPages(4).Enabled = True
+                     .TabCleanup.Enabled = True
+                     .TabPayments.Enabled = True
                  End With
                  Database.CloseDB()
                  My.Settings.DBDisabled = False
