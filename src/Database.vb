@@ -754,7 +754,7 @@ Module Database
             ' guard.
             System.IO.File.WriteAllText(fullpath, mycsv)
             'ask to open resulting report
-            If MsgBox("Do you want to view your report?", CType(vbYesNo, MsgBoxStyle), PQM.Text) = MsgBoxResult.Yes Then Process.Start(fullpath)
+            If MsgBox("Do you want to view your report?", vbYesNo, PQM.Text) = MsgBoxResult.Yes Then Process.Start(fullpath)
 
         Catch ex As Exception
             MsgBox("Export to CSV: " & ex.Message, CType(vbCritical + vbOKOnly, MsgBoxStyle), PQM.Text)
@@ -814,7 +814,7 @@ Module Database
             End With
             System.IO.File.WriteAllText(fullpath, myhtml)
             'ask to open resulting report
-            If MsgBox("Do you want to view your report?", CType(vbYesNo, MsgBoxStyle), PQM.Text) = MsgBoxResult.Yes Then Process.Start(fullpath)
+            If MsgBox("Do you want to view your report?", vbYesNo, PQM.Text) = MsgBoxResult.Yes Then Process.Start(fullpath)
 
 
         Catch ex As Exception
