@@ -250,7 +250,7 @@ Module Database
                 Return (False)
             End If
 
-            Dim rtrn As Object
+            Dim rtrn As String
             If sourcequery = "" Then
                 rtrn = InputBox("Please provide a source query", PQM.Text)
                 ' InputBox returns an empty string on Cancel, so cancelling and entering nothing
@@ -280,7 +280,7 @@ Module Database
 
             'open the destconnection
             Dim cmd As OleDbCommand
-            Dim endingqry As Object
+            Dim endingqry As String
             Dim sdestcnt As Integer = 0
             destcon.Open()
             'loop through the source rows
@@ -706,7 +706,7 @@ Module Database
     Sub ExportGridToCSV(ByRef myfilename As String, ByRef mygrid As ListView)
         'this variable stores the report information
         Dim mycsv As String, fullpath As String
-        Dim mycspart As Object
+        Dim mycspart As String
 
         Try
 

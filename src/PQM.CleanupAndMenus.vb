@@ -210,7 +210,7 @@ Partial Public Class PQM
 
     Private Sub AddCommentToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs) Handles AddCommentToolStripMenuItem.Click
         ' Cancel returns an empty string, so cancelling still stores and logs an empty comment.
-        Dim cmt As Object = InputBox("Print Job Comment:", Text)
+        Dim cmt As String = InputBox("Print Job Comment:", Text)
         For Each Item In grdPrinterQueue.SelectedItems
             Try
                 With Item

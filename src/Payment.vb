@@ -50,7 +50,7 @@ Public Class Payment
     Private Sub MenuEditCost_Click(sender As Object, e As EventArgs) Handles MenuEditCost.Click
         Try
             If lstPaidJobs.SelectedItems.Count = 0 Then Exit Sub
-            Dim jobCost As Object = InputBox("Override Cost:", PQM.Text, CType(lstPaidJobs.SelectedItems(0).SubItems(10).Text, Decimal))
+            Dim jobCost As String = InputBox("Override Cost:", PQM.Text, CType(lstPaidJobs.SelectedItems(0).SubItems(10).Text, Decimal))
             ' An empty entry means cancel. A non-numeric entry throws and is ignored.
             If jobCost = "" Or jobCost = lstPaidJobs.SelectedItems(0).SubItems(10).Text Then Exit Sub
             lstPaidJobs.SelectedItems(0).SubItems(10).Text = Convert.ToDecimal(jobCost).ToString("c")
